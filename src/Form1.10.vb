@@ -1,0 +1,12 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+#Region "Wifi"
+
+    Public Structure Student
+        Dim Location As Point
+        Dim neighbours As String
+        Dim dotime As Date
+    End Structure
+#End Region
+
+End Class
