@@ -1,5 +1,7 @@
 Imports TelmeTra.GlobalVariables
 Public Class ComPort
+    Public Shared ReadOnly Property SerialPort1 As IO.Ports.SerialPort = GlobalVariables.SerialPort1
+    Public Shared data_available As String
 
     Private Sub RS232_SETUP_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Call Loadports()

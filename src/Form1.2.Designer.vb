@@ -55,4 +55,6 @@ Partial Class Form1
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Wifi6_button As System.Windows.Forms.Button
     Friend WithEvents Wifi4_button As System.Windows.Forms.Button
+    Friend WithEvents WiFiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HEXTERMToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 End Class

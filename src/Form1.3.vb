@@ -33,6 +33,15 @@ Partial Public Class Form1
     Dim textbut(8) As Button
 
     Public Sub New()
+        ReDim parambox(40), boxlabel(40), labeltxt(40)
+        ReDim Vane(Vane_no), Vlit(Vane_no), VaneDurLabels(Vane_no), VaneNextLabels(Vane_no)
+        ReDim node_Box(Maxnodes), Ninfo(Maxnodes), Node_Location(Maxnodes), Node_Sensor(Maxnodes), Node_netimeout(Maxnodes), Node_ComTimeout(Maxnodes), Node_show(Maxnodes)
+        ReDim Node_steps_stored(Maxnodes), Node_steps_transmited(Maxnodes), Node_steps_verified(Maxnodes), Node_steps_cnt(Maxnodes), Node_state(Maxnodes), Node_battery(Maxnodes)
+        ReDim Node_RTC(Maxnodes), Node_Next(Maxnodes), Node_Vers(Maxnodes), Node_Temp(Maxnodes), Node_Log_timeout(Maxnodes), Node_Rtcrfs(Maxnodes), Node_Humidity(Maxnodes)
+        ReDim boxA(Maxnodes), boxB(Maxnodes), boxC(Maxnodes), boxD(Maxnodes)
+        ReDim Node_vane_steps(Maxnodes, 9), Node_vane(Maxnodes, 9), Node_nb(Maxnodes, Maxnodes), Node_rs(Maxnodes, Maxnodes)
+        ReDim Node_Prg_time(Maxnodes, maxnodesteps), Node_Prg_day(Maxnodes, maxnodesteps), Node_Prg_Every(Maxnodes, maxnodesteps), Node_Prg_vane(Maxnodes, maxnodesteps), Node_Prg_Vanno(Maxnodes, maxnodesteps), Node_Prg_dur(Maxnodes, maxnodesteps)
+        ReDim Exelist_time(200), Exelist_vane(200), Exelist_dur(200), Exelist_Group(200), Exelist_Mult(200), Exelist_Every(200), Exelist_Day(200)
         InitializeComponent()
     End Sub
 

@@ -312,7 +312,7 @@ Partial Public Class Form1
     ''' node alone. Byte 13 and bytes 22 onward stay zero.
     ''' </summary>
     Private Sub Send_time(N As Byte, Flags As Short)
-        Dim day1 As Integer = Day(Now)
+        Dim day1 As Integer = DateAndTime.Day(Now)
         Dim inx As Short
         For inx = 0 To 30
             TXbuff(inx) = 0

@@ -439,7 +439,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub ΡΥΘΜΙΣΗΚΑΙΕΛΕΓΧΟΣWIFIToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ΡΥΘΜΙΣΗΚΑΙΕΛΕΓΧΟΣWIFIToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles WiFiToolStripMenuItem.Click
         Dim wiset As New WiFi_Setup
 
         ' The timer is paused while the modal dialog is open so its ticks do not run during setup,
@@ -448,5 +448,14 @@ Partial Public Class Form1
         wiset.ShowDialog()
         Timer2.Start()
 
+    End Sub
+
+    Private Sub HEXTERMToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HEXTERMToolStripMenuItem.Click
+        ' The terminal reads the same port, so this form neither reads nor sends while it is open.
+        Timer1.Stop()
+        Timer2.Stop()
+        HEXTERM.ShowDialog()
+        Timer1.Start()
+        Timer2.Start()
     End Sub
 End Class

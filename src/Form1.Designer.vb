@@ -41,11 +41,13 @@ Partial Class Form1
         Me.LOAD_INI = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
         Me.Net_test_MenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.WiFiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HEXTERMToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Show_nodes = New System.Windows.Forms.CheckBox()
         Me.Show_net = New System.Windows.Forms.CheckBox()
         Me.Show_vanes = New System.Windows.Forms.CheckBox()
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
+        Me.SerialPort1 = GlobalVariables.SerialPort1
         Me.ColorPanel = New System.Windows.Forms.Panel()
         Me.Panel8 = New System.Windows.Forms.Panel()
         Me.Panel1 = New System.Windows.Forms.Panel()
@@ -258,7 +260,7 @@ Partial Class Form1
         '
         'SetupToolStripMenuItem
         '
-        Me.SetupToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Set_Nodes_Vanes_MenuItem, Me.ToolStripSeparator1, Me.Set_Com_Port, Me.ΚΩΔΙΚΟΣΤΕΧΝΙΚΟΥToolStripMenuItem, Me.ToolStripSeparator2, Me.LoadImageToolStripMenuItem, Me.INI_FILES, Me.ToolStripSeparator4, Me.Net_test_MenuItem})
+        Me.SetupToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Set_Nodes_Vanes_MenuItem, Me.ToolStripSeparator1, Me.Set_Com_Port, Me.ΚΩΔΙΚΟΣΤΕΧΝΙΚΟΥToolStripMenuItem, Me.ToolStripSeparator2, Me.LoadImageToolStripMenuItem, Me.INI_FILES, Me.ToolStripSeparator4, Me.Net_test_MenuItem, Me.WiFiToolStripMenuItem, Me.HEXTERMToolStripMenuItem})
         Me.SetupToolStripMenuItem.Name = "SetupToolStripMenuItem"
         Me.SetupToolStripMenuItem.Size = New System.Drawing.Size(97, 20)
         Me.SetupToolStripMenuItem.Text = "ΕΓΚΑΤΑΣΤΑΣΗ"
@@ -339,6 +341,18 @@ Partial Class Form1
         Me.Net_test_MenuItem.Name = "Net_test_MenuItem"
         Me.Net_test_MenuItem.Size = New System.Drawing.Size(204, 22)
         Me.Net_test_MenuItem.Text = "TEST MODE"
+        '
+        'WiFiToolStripMenuItem
+        '
+        Me.WiFiToolStripMenuItem.Name = "WiFiToolStripMenuItem"
+        Me.WiFiToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
+        Me.WiFiToolStripMenuItem.Text = "ΡΥΘΜΙΣΗ ΚΑΙ ΕΛΕΓΧΟΣ WIFI"
+        '
+        'HEXTERMToolStripMenuItem
+        '
+        Me.HEXTERMToolStripMenuItem.Name = "HEXTERMToolStripMenuItem"
+        Me.HEXTERMToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
+        Me.HEXTERMToolStripMenuItem.Text = "HEXTERM"
         '
         'Show_nodes
         '

@@ -33,53 +33,6 @@ Public Class Form1
     Dim lastFormName As String
 
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Dir returns "" when the folder is missing. The "Old" subfolder is only created here,
-        ' together with the data folder, so it is never added to an existing data folder.
-        If Dir(path, FileAttribute.Directory) = "" Then
-            MkDir(path)
-            MkDir(path & "Old")
-        End If
-        'Copy template files from exe directory to data directory filles
-        File.Copy("mapstr.cfg", path & "mapstr.cfg", True)
-        ' Both copies overwrite, so edits made to the copies in the data folder are replaced on
-        ' every start. The source names are relative to the current working directory.
-        File.Copy("DO_NOT_DELETE.mdb", path & "DO_NOT_DELETE.mdb", True)
-
-        ' CurrentDeployment throws when the app is not network deployed, so this check must come
-        ' first. A local or IDE run shows the assembly version and sets TestMode.
-        If Not (System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed) Then
-            Me.Text = "WiFi Drip " & System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString & " (TEST MODE)"
-            TestMode = True
-        Else
-            Me.Text = "WiFi Drip " & System.Deployment.Application.ApplicationDeployment.CurrentDeployment.CurrentVersion.ToString & "     " & System.Deployment.Application.ApplicationDeployment.CurrentDeployment.CurrentVersion.Revision
-        End If
-
-
-        ' This replaces the enabled protocol set, so outgoing HTTPS in this process offers only
-        ' TLS 1.2.
-        System.Net.ServicePointManager.SecurityProtocol = CType(System.Net.SecurityProtocolType.Tls12, System.Net.SecurityProtocolType)  '3072
-
-        ' The port window opens on every path, including when reading the command line fails.
-        ' Argument "904" also sets frmCount to 4.
-        Try
-            If Command() = "904" Then
-                frmCount = 4
-                ComPort.Show()
-            Else
-                ComPort.Show()
-            End If
-        Catch
-            ComPort.Show()
-        End Try
-        Form2.Hide()
-        Form4.Hide()
-
-        ' allForms now holds only the MDI children open at this moment. OpenNewForms and
-        ' FormClosing work from this array.
-        allForms = Me.MdiChildren()
-    End Sub
-
     ''' <summary>
     ''' A form is matched to an open child by Name only. A match activates the open one and closes
     ''' the passed instance. Every other child is hidden.
@@ -195,7 +148,7 @@ Public Class Form1
         Next
     End Sub
 
-    Private Sub WiFiToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles WiFiToolStripMenuItem.Click
+    Private Sub WiFiToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Dim WiFi_Setup As New WiFi_Setup
         OpenNewForms(WiFi_Setup)
     End Sub

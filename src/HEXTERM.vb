@@ -1,7 +1,7 @@
 Public Class HEXTERM
     ' HyperTerminal clone. 
 
-    Private Sub HEXTERM_Resize(sender As Object, e As EventArgs) Handles Me.Resize, Me.Load
+    Private Sub HEXTERM_Resize_Send(sender As Object, e As EventArgs) Handles Me.Resize, Me.Load
         ' The send box and the Internet group keep fixed offsets from the right edge. This also
         ' runs on Load.
         Box_COM_Send_Data.Location = New Point(Me.Size.Width - 430, 12)

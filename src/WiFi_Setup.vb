@@ -44,7 +44,7 @@ Public Class WiFi_Setup
     End Sub
 
 
-    Private Sub File_Save_Click(sender As Object, e As EventArgs)
+    Private Sub File_Save_Click(sender As Object, e As EventArgs) Handles File_Save.Click
         Dim contents As String = File_Save_txt.Text
         contents = contents.Replace(vbNewLine, vbCrLf)
 
@@ -54,7 +54,7 @@ Public Class WiFi_Setup
     End Sub
 
 
-    Private Sub FileLoad_Click(sender As Object, e As EventArgs)
+    Private Sub FileLoad_Click(sender As Object, e As EventArgs) Handles FileLoad.Click
         File_Save_txt.Text = System.IO.File.ReadAllText("scripts\WIFI.SCR")
         FileName_label.Text = "scripts\WIFI.SCR"
     End Sub
