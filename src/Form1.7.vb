@@ -410,6 +410,7 @@ X:
 
                             For i = 1 To 4
                                 VaneIndex = Node_vane(NodeIndex, i)
+                                If Vane(VaneIndex) Is Nothing Then Continue For
 
                                 If VaneIndex = Masterno Then
                                     Vane(VaneIndex).BackColor = System.Drawing.Color.Gold
