@@ -460,7 +460,7 @@ Partial Public Class Form1
         Next
         ' Send_mode 1 hands the work to Send_programm_Scheduler; with no reachable node the panel
         ' closes at once.
-        If Nodecount > 0 Then Node_cnt = 0 : Send_mode = 1 Else : Send_progarm_panel.Visible = False
+        If Nodecount > 0 Then Node_cnt = 0 : Send_mode = 1 Else Send_progarm_panel.Visible = False
     End Sub
     ''' <summary>
     ''' Sends at most one packet per call, going round Node_cnt from 1 to Maxnodes - 1, starting
@@ -525,7 +525,7 @@ Partial Public Class Form1
             ' The filler duration 32766 halves to 16383 and is sent as 0xFFFF. Any other duration
             ' is shifted left two bits with the valve index 0 to 3 in the low bits, e.g. 300 with
             ' valve 2 gives 1201 = 0x04B1.
-            If timco = 16383 Then timco = &HFFFF Else : timco = timco * 4 + vane_id
+            If timco = 16383 Then timco = &HFFFF Else timco = timco * 4 + vane_id
             ldur = timco And &HFF& : hdur = (timco And &HFF00&) / 256
             TXbuff(j + 0) = ldur : TXbuff(j + 1) = hdur
             TXbuff(j + 2) = i And &HFF& : TXbuff(j + 3) = (i And &HFF00&) / 256

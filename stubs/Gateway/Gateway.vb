@@ -31,6 +31,7 @@ Module Gateway
         Public Started(4) As Double
         Public Litres(4) As Integer
         Public Changed(4) As Boolean
+        Public Code(4) As Integer          ' valve status: 1 programme start, 2 end, 5 on, 6 off
         Public LastRun(4) As Integer       ' day*86400 + start of the last programme step run
         Public Function Clock() As Double
             Return (Date.Now.TimeOfDay.TotalSeconds + Offset + 86400) Mod 86400
@@ -222,10 +223,10 @@ Module Gateway
         Dim v = f(7)
         Select Case f(6)
             Case 2 ' valve on for the duration given, in 2 s units
-                If v >= 1 And v <= 4 Then Switch(n, v, (f(8) + f(9) * 256) * 2)
+                If v >= 1 And v <= 4 Then Switch(n, v, (f(8) + f(9) * 256) * 2, 5)
                 Valves(n)
             Case 3 ' valve off
-                If v >= 1 And v <= 4 Then Switch(n, v, 0)
+                If v >= 1 And v <= 4 Then Switch(n, v, 0, 6)
                 Valves(n)
             Case 4 ' humidity read
                 Dim h = CInt(n.Humidity)
@@ -236,7 +237,8 @@ Module Gateway
         End Select
     End Sub
 
-    Sub Switch(n As Node, v As Integer, seconds As Integer)
+    Sub Switch(n As Node, v As Integer, seconds As Integer, code As Integer)
+        n.Code(v) = code
         If seconds > 0 Then
             n.Until(v) = n.Clock() + seconds : n.Started(v) = n.Clock() : n.Litres(v) = 0
         Else
@@ -255,7 +257,7 @@ Module Gateway
         For k = 0 To 3
             Dim j = 6 + 5 * k
             Dim code = f(j) + f(j + 1) * 256
-            If code = &HFFFF Then Continue For ' an empty slot or a valve with no step
+            If code = &HFFFF Or f(j + 2) + f(j + 3) * 256 = &HFFFF Then Continue For ' an empty slot or a valve with no step
             n.NewSteps.Add(New Stepx With {.Valve = (code And 3) + 1, .Seconds = (code >> 2) * 2,
                            .Start = (f(j + 2) + f(j + 3) * 256) * 2, .Day = f(j + 4) And 15, .Every = f(j + 4) >> 4})
         Next
@@ -337,7 +339,7 @@ Module Gateway
             Dim left = If(running, CInt(n.Until(v) - clock) \ 2, 0)
             ' Ten litres a minute while a valve runs.
             If running Then n.Litres(v) = CInt((clock - n.Started(v)) / 6)
-            f(j) = If(running, 1, 0) + If(n.Changed(v), 0, 128)
+            f(j) = n.Code(v) + If(n.Changed(v), 0, 128)
             f(j + 1) = left And 255 : f(j + 2) = left >> 8
             f(j + 3) = n.Litres(v) And 255 : f(j + 4) = n.Litres(v) >> 8
             n.Changed(v) = False
@@ -400,13 +402,13 @@ Module Gateway
             For Each s In n.Steps
                 Dim key = Date.Today.DayOfYear * 86400 + s.Start
                 If Runs_on(s, 0) AndAlso clock >= s.Start AndAlso clock < s.Start + 5 AndAlso n.LastRun(s.Valve) <> key Then
-                    n.LastRun(s.Valve) = key : Switch(n, s.Valve, s.Seconds) : record = True
+                    n.LastRun(s.Valve) = key : Switch(n, s.Valve, s.Seconds, 1) : record = True
                 End If
             Next
             For v = 1 To 4
-                If n.Until(v) > 0 And n.Until(v) <= clock Then n.Until(v) = 0 : n.Changed(v) = True : record = True
-                ' Humidity rises while a valve waters and falls slowly otherwise.
+                If n.Until(v) > 0 And n.Until(v) <= clock Then Switch(n, v, 0, 2) : record = True
             Next
+            ' Humidity rises while a valve waters and falls slowly otherwise.
             n.Humidity = Math.Max(5, Math.Min(95, n.Humidity + If(n.Until.Any(Function(u) u > clock), 0.002, -0.0002)))
             If record Then
                 Dim f(33) As Byte

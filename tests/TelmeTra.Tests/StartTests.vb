@@ -29,7 +29,7 @@ Vane = V=003 X=0260 Y=0240 N=031 I=000 A=000 P=000 T=000 H=000 S=000 W=00 D=mast
             Assert.Equal("1", rig.Plan("1").Text)
             Assert.Equal("MV", rig.Plan("3").Text)
             Assert.True(TelmeTra.GlobalVariables.SerialPort1.IsOpen)
-            Assert.True(rig.Expect({&H25, 4, &H5A, &H55, 0, 0}, 12))
+            rig.Must({&H25, 4, &H5A, &H55, 0, 0}, 12)
         End Using
     End Sub
 End Class

@@ -1,0 +1,112 @@
+''' <summary>
+''' The jobs that go over the serial line, with the test playing the gateway on the pair's other
+''' end: the frames Form1 sends, and what it shows and logs from the frames it reads.
+''' </summary>
+Public Class LineTests
+    Const Ini As String = "Porta = COM1" & vbLf & StartTests.Ini
+    Const Prg As String =
+"Prog = 1  G 1  T 06:00  D 100  E 1  W 1    
+Prog = 2  G 2  T 07:00  D 100  E 1  W 1    
+Group = 001 M=001 P=100 S=1/10.00 2/05.00
+Group = 002 M=001 P=100 S=3/02.00
+"
+
+    Private Shared Function Box(rig As Rig, name As String) As String
+        Return rig.Form.Send_progarm_panel.Controls(name).Text.Trim()
+    End Function
+
+    <Fact>
+    Public Sub Send_programme_fills_the_panel_from_the_acks_and_closes_then_resends_all()
+        Using rig As New Rig(Ini, Prg)
+            rig.Status(2) : rig.Status(3) : rig.Pump(1)
+            Rig.Click(rig.Form.Send_programm_MenuItem)
+            Assert.True(rig.Form.Send_progarm_panel.Visible)
+            Assert.Equal({"2", "4", "0", "0"}, {Box(rig, "A1"), Box(rig, "B1"), Box(rig, "C1"), Box(rig, "D1")})
+            Assert.Equal("3", Box(rig, "A2"))
+            ' Node 2: valve 1 for 600 s at 06:00:10, valve 2 for 300 s after it, fillers for 3 and 4.
+            rig.Must({3, 24, 0, 2, 0, &H81, &HB0, 4, &H35, &H2A, &H11, &H59, 2, &H66, &H2B, &H11, 255, 255, 255, 255, 0, 255, 255, 255, 255, 0}, 9)
+            rig.Ack(2)
+            Assert.True(rig.Pump(2, Function() Box(rig, "D1") = "4"))
+            Assert.Equal("4", Box(rig, "C1"))
+            ' Node 3 carries the master valve: last packet 128 + master 64.
+            rig.Must({3, 24, 0, 3, 0, &HC1}, 9)
+            rig.Ack(3)
+            Assert.True(rig.Pump(9, Function() Not rig.Form.Send_progarm_panel.Visible))
+            rig.Received.Clear()
+            rig.Form.ΕΠΑΝΑ_ΑΠΟΣΤΟΛΗToolStripMenuItem.PerformClick()
+            rig.Must({3, 24, 0, 2, 0, &H81}, 9)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Programme_packets_split_in_fours_and_are_resent_when_the_gateway_did_not_send()
+        Using rig As New Rig(Ini, "Prog = 1  G 1  T 06:00  D 100  E 2  W 3    " & vbLf & "Group = 001 M=002 P=100 S=1/1.00 2/1.00 1/1.00 2/1.00 1/1.00" & vbLf)
+            rig.Status(2) : rig.Pump(1)
+            Rig.Click(rig.Form.Send_programm_MenuItem)
+            ' Five steps and two fillers: packet 1 holds four (every 2, day 3: &H23) ...
+            rig.Must({3, 24, 0, 2, 0, 1, &H78, 0}, 9)
+            Assert.Equal(&H23, rig.Received(rig.IndexOf({3, 24, 0, 2, 0, 1}) + 10))
+            rig.SendText("& N" & vbLf)
+            rig.Received.Clear()
+            ' ... and goes again when the gateway says it did not send it.
+            rig.Must({3, 24, 0, 2, 0, 1, &H78, 0}, 9)
+            rig.Ack(2)
+            rig.Must({3, 24, 0, 2, 0, &H82}, 9)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Settings_go_to_each_live_node_and_email_texts_to_the_main_node()
+        Using rig As New Rig(Ini)
+            rig.Status(2) : rig.Status(3) : rig.Pump(1)
+            rig.Form.ΡΥΘΜΙΣΕΙΣΕΓΚΑΤΑΣΤΑΣΗΣToolStripMenuItem.PerformClick()
+            Assert.True(rig.Form.Settings_panel.Visible)
+            rig.Form.Settings_panel.Controls("Par21").Text = "farm"
+            rig.Form.Settings_panel.Controls("Par25").Text = "a@b.gr"
+            Rig.Click(rig.Form.Email_parameters_send_Button)
+            rig.Must({19, 29, 65, AscW("f"), AscW("a"), AscW("r"), AscW("m"), 0})
+            rig.Must({19, 29, 69, AscW("a"), AscW("@")})
+            rig.Must({20, 24, 0, 30, 0})
+            Rig.Click(rig.Form.Parameter_send_Button)
+            Assert.False(rig.Form.Settings_panel.Visible)
+            ' Time, flow settings 20/20, 100 %, options, day, NEXTRFS, 10/2 and 12/2, master node 3 valve 1.
+            rig.Must({3, 24, 0, 2, 2, 4}, 9)
+            Dim at = rig.IndexOf({3, 24, 0, 2, 2, 4})
+            Assert.Equal({20, 20, 100}, rig.Received.Skip(at + 8).Take(3).Select(Function(b) CInt(b)))
+            Assert.Equal({16, 0, 5, 6, 3, 1}, rig.Received.Skip(at + 14).Take(6).Select(Function(b) CInt(b)))
+            rig.Ack(2)
+            Assert.True(rig.Pump(2, Function() Box(rig, "C1") = "OK"))
+            rig.Must({3, 24, 0, 3, 2, 4}, 9)
+            rig.Ack(3)
+            Assert.True(rig.Pump(9, Function() Not rig.Form.Send_progarm_panel.Visible))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Net_check_draws_the_links_and_the_wifi_buttons_and_test_mode_show_on_the_line()
+        Using rig As New Rig(Ini)
+            Rig.Click(rig.Form.Net_test_MenuItem)
+            Assert.True(rig.Form.Net_Panel.Visible)
+            Rig.Click(rig.Form.Start_Check_net)
+            rig.Must({10, 4, 255, 255, 32, 1}, 9)
+            rig.Node_says("R"c, 2, 0, 0, 0, 0, 0, 3, 45, 0, 1, 35)
+            rig.Send(AscW("Y"), 3, 0, 2, 30)
+            Assert.True(rig.Pump(15, Function() rig.Form.ColorPanel.Visible))
+            Rig.Click(rig.Form.Stop_Check_net)
+            rig.Must({10, 4, 255, 255, 32, 0}, 9)
+            Rig.Click(rig.Form.Clear_net)
+            Assert.False(rig.Form.ColorPanel.Visible)
+            rig.Form.Test_Mode_CheckBox.Checked = True
+            Rig.Click(rig.Form.Wifi4_button)
+            rig.Must({21, 3, 4})
+            Assert.Contains("15 03 04", rig.Form.RichTextBox2.Text)
+            rig.SendText("> WiFi STATUS: connected" & vbLf)
+            rig.Node_says("R"c, 3, 0, 0, 0, 6, 55, 0)
+            Assert.True(rig.Pump(3, Function() rig.Form.RichTextBox2.Text.Contains("52 08 00 03")))
+            Assert.Contains("> WiFi STATUS: connected", rig.Log("email_Log"))
+            rig.Received.Clear()
+            Rig.Click(rig.Form.NetExitButton)
+            rig.Must({10, 4, 255, 255, 32, 0}, 9)
+        End Using
+    End Sub
+End Class
