@@ -76,7 +76,7 @@ Group = 002 M=001 P=100 S=3/02.00
             Assert.Equal({16, 0, 5, 6, 3, 1}, rig.Received.Skip(at + 14).Take(6).Select(Function(b) CInt(b)))
             rig.Ack(2)
             Assert.True(rig.Pump(2, Function() Box(rig, "C1") = "OK"))
-            rig.Must({3, 24, 0, 3, 2, 4}, 9)
+            rig.Must({3, 24, 0, 3, 2, 4}, 15)
             rig.Ack(3)
             Assert.True(rig.Pump(9, Function() Not rig.Form.Send_progarm_panel.Visible))
         End Using
@@ -107,6 +107,112 @@ Group = 002 M=001 P=100 S=3/02.00
             rig.Received.Clear()
             Rig.Click(rig.Form.NetExitButton)
             rig.Must({10, 4, 255, 255, 32, 0}, 9)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Valve_table_sends_valve_then_humidity_settings_and_the_descriptions()
+        Using rig As New Rig(Ini)
+            rig.Status(2) : rig.Pump(1)
+            Rig.OnForm("formT", Sub(f)
+                                    Dim t = DirectCast(f, TelmeTra.formT)
+                                    t.DGV_Vanes.Rows(0).Cells(2).Value = "300"
+                                    t.DGV_Vanes.Rows(0).Cells(3).Value = "500"
+                                    t.DGV_Vanes.Rows(0).Cells(4).Value = "1000"
+                                    Rig.Click(t.Send_values_Button)
+                                End Sub)
+            Rig.Click(rig.Form.Set_Nodes_Vanes_MenuItem)
+            ' Valve 1: high bits &H35, then 300, 500 and 1000 low bytes; valve 2: Maxflow 0 goes as 500.
+            rig.Must({3, 24, 0, 2, 2, 2, &H35, &H2C, &HF4, &HE8, 0, 4, 0, &HF4, 0, 0}, 9)
+            rig.Ack(2)
+            ' Then the humidity parameters, type 7 for a node without a sensor.
+            rig.Must({3, 24, 0, 2, 2, 7}, 15)
+            rig.Ack(2)
+            Assert.True(rig.Pump(9, Function() Not rig.Form.Send_progarm_panel.Visible))
+            Rig.OnForm("formT", Sub(f) Rig.Click(DirectCast(f, TelmeTra.formT).Send_descr_Button))
+            Rig.Click(rig.Form.Set_Nodes_Vanes_MenuItem)
+            rig.Must({20, 28, 1, 2, 1, AscW("f"), AscW("i"), AscW("r"), AscW("s"), AscW("t"), 32, AscW("#"), AscW("1")})
+            rig.Must({20, 28, 3, 3, 1, AscW("m")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Valve_and_node_commands_from_the_map()
+        Using rig As New Rig(Ini)
+            Rig.Raise(rig.Plan("1"), "OnClick", Rig.Mouse(MouseButtons.Right))
+            Assert.True(rig.Form.Vane_control_Panel.Visible)
+            rig.Form.VCP_Vave_on_time.Text = "60"
+            Rig.Click(rig.Form.VCP_Vave_on)
+            ' Valve 1 of node 2 on for 30 x 2 s.
+            rig.Must({3, 24, 0, 2, 2, 3, 2, 1, 30, 0}, 9)
+            Rig.Raise(rig.Plan("1"), "OnClick", Rig.Mouse(MouseButtons.Right))
+            Rig.Click(rig.Form.VCP_Vave_off)
+            rig.Must({3, 24, 0, 2, 2, 3, 3, 1}, 9)
+            Rig.Raise(rig.Plan("Node2"), "OnMouseDown", Rig.Mouse(MouseButtons.Right))
+            rig.Must({3, 6, 0, 2, 2, 3, 8}, 9)
+            rig.Form.Set_Hum_Sensor.Checked = True
+            Rig.Raise(rig.Plan("Node2"), "OnMouseDown", Rig.Mouse(MouseButtons.Right))
+            Assert.True(rig.Form.Hum_Set_Panel.Visible)
+            Rig.Click(rig.Form.Do_measr)
+            rig.Must({3, 6, 0, 2, 2, 3, 4}, 9)
+            rig.Node_says("R"c, 2, 0, 0, 0, 4, 57, 0)
+            Assert.True(rig.Pump(2, Function() rig.Form.Hum_value.Text = "57"))
+            Rig.Click(rig.Form.HumidityLowButton)
+            rig.Must({3, 6, 0, 2, 2, 3, 6}, 9)
+            Rig.Click(rig.Form.HumidityHighButton)
+            rig.Must({3, 6, 0, 2, 2, 3, 7}, 9)
+            Rig.Click(rig.Form.Hum_exit)
+            Assert.False(rig.Form.Hum_Set_Panel.Visible)
+            rig.Must({3, 6, 0, 2, 2, 3, 5}, 9)
+            Rig.Raise(rig.Plan("Node3"), "OnMouseDown", Rig.Mouse(MouseButtons.Middle))
+            ' Node 3 is asked for its time, with the next runs (NEXTRFS).
+            rig.Must({3, 24, 0, 3, 2, 4}, 15)
+            Assert.Equal(16, rig.Received(rig.IndexOf({3, 24, 0, 3, 2, 4}) + 14))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Node_reports_show_on_the_map_and_go_to_the_logs()
+        Using rig As New Rig(Ini)
+            ' A node whose clock is 100 s off, just reset: logged, and sent the time.
+            rig.Status(2, 372, CInt(Date.Now.TimeOfDay.TotalSeconds) + 100, 8192)
+            rig.Must({3, 24, 0, 2, 2, 4}, 12)
+            Assert.Contains("Node 2 Time adjust", rig.Log("NodeLog"))
+            Assert.Contains("Node 2 CPU RESET", rig.Log("NodeLog"))
+            Assert.Equal("3.72", rig.Plan("Ninfo2").Text)
+            ' Valve 1 (slot 1 of node 2) switched on: 2 minutes left, 12 litres; slots 3 and 4 are empty.
+            rig.Node_says("R"c, 2, 0, 0, 0, 1, 5, 60, 0, 12, 0, 128, 0, 0, 0, 0, 128, 0, 0, 0, 0, 128, 0, 0, 0, 0)
+            Assert.True(rig.Pump(2, Function() rig.Plan("1").BackColor = Color.Coral))
+            Assert.Equal("02:00", CType(rig.Field("VaneDurLabels"), Label())(1).Text)
+            Assert.Equal("12", CType(rig.Field("Vlit"), Label())(1).Text)
+            Assert.Contains("|  1", rig.Log("VaneLog").Replace("| 1", "|  1"))
+            ' Next run of valve 2 (slot 2): tomorrow 07:00.
+            rig.Node_says("R"c, 2, 0, 0, 0, 3, 0, 0, 0, 0, 0, 0, 99, &H38, &H31, 1, 0, 0, 99, 0, 0, 99)
+            Assert.True(rig.Pump(2, Function() CType(rig.Field("VaneNextLabels"), Label())(2).Text.Contains("07:00")))
+            rig.Form.Show_humidity.Checked = True
+            rig.Node_says("R"c, 2, 0, 0, 0, 6, 55, 0)
+            Assert.True(rig.Pump(2, Function() rig.Plan("Ninfo2").Text = "55%"))
+            rig.Send(AscW("g"), 3, 2, 55, 0)
+            rig.SendText("> mail sent" & vbLf)
+            rig.SendText(": text" & vbLf)
+            Assert.True(rig.Pump(3, Function() rig.Form.RichTextBox2.Text.Contains(": text")))
+            Assert.Contains("2= 55%", rig.Log("HumLog"))
+            Assert.Contains("> mail sent", rig.Log("email_Log"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Timer_broadcasts_the_time_notes_the_start_logs_nodes_and_times_out_links()
+        Using rig As New Rig(Ini)
+            rig.Status(2) : rig.Status(3)
+            rig.Must({2, 24, 255, 254, 0, 1}, 17)
+            Assert.Equal(16, rig.Received(rig.IndexOf({2, 24, 255, 254, 0, 1}) + 14))
+            rig.Form.GetType().GetField("start_delay", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(rig.Form, CByte(118))
+            Assert.True(rig.Pump(4, Function() rig.Log("NodeLog").Contains("WiFi Drip program start")))
+            CType(rig.Field("Node_Log_timeout"), Short())(3) = 3600
+            Assert.True(rig.Pump(3, Function() rig.Log("NodeLog").Contains(" | 3 | ")))
+            CType(rig.Field("Node_ComTimeout"), Short())(2) = 1
+            Assert.True(rig.Pump(3, Function() rig.Plan("Node2").BackColor = Color.SkyBlue))
         End Using
     End Sub
 End Class
