@@ -80,11 +80,11 @@ Partial Public Class Form1
 
             FileClose(1)
 
-            ' Remembers the folder of the loaded file; a path without "\" throws here and is
-            ' reported by the Catch below.
-            Last_dir = path.Substring(0, path.LastIndexOf("\"))
+            ' Remembers the folder of the loaded file.
+            Last_dir = IO.Path.GetDirectoryName(path)
 
         Catch ex As Exception
+            FileClose(1)
             MessageBox.Show("Loadprogram " & ex.Message)
         End Try
 
@@ -359,6 +359,7 @@ Partial Public Class Form1
             FileClose(1)
 
         Catch EX As Exception
+            FileClose(1)
             MessageBox.Show(EX.Message)
         End Try
 
@@ -382,7 +383,6 @@ Partial Public Class Form1
             If openfd1.FileName <> "" Then
                 LogFile = openfd1.FileName
 
-                Loadprogram(openfd1.FileName)
                 List_Vanelog(0)
             End If
         End If

@@ -8,19 +8,21 @@ Public Class Form4
         Load_Program_Table()
         Load_Groups_Table()
         Load_Vanes_Table()
+        If G_percent <> "" Then Global_percent.Text = G_percent
 
     End Sub
 
     Private Sub Form4_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dim myresult As Integer
 
-        ' A Yes saves the program and the groups, and SaveRFS records the answer. The global
+        ' A Yes saves the program, the groups and the descriptions, and SaveRFS records the answer. The global
         ' percent is copied whichever answer is given.
         myresult = MsgBox("Να γινει αποθηκευση ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Εγιναν αλλαγες !")
 
         If myresult = vbYes Then
             UpdateProg()
             Update_Groups()
+            Update_Vanes()
             SaveRFS = True
 
         Else
@@ -199,6 +201,7 @@ Public Class Form4
         If e.Button = Windows.Forms.MouseButtons.Right AndAlso e.RowIndex >= 0 Then
             rowIndex = e.RowIndex
             DGVgroups.CurrentCell = DGVgroups.Rows(e.RowIndex).Cells(1)
+            CMS_delete_group_row.Show(Cursor.Position)
         End If
     End Sub
     Private Sub CMS_delete_group_row_Click(sender As Object, e As EventArgs) Handles CMS_delete_group_row.Click
