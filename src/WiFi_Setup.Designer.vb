@@ -90,8 +90,6 @@ Partial Class WiFi_Setup
         '
         'WiFi_WriteGrid
         '
-        Me.WiFi_WriteGrid.ColumnCount = 1
-        Me.WiFi_WriteGrid.RowCount = 6
         Me.WiFi_WriteGrid.Location = New System.Drawing.Point(12, 94)
         Me.WiFi_WriteGrid.Name = "WiFi_WriteGrid"
         Me.WiFi_WriteGrid.Size = New System.Drawing.Size(258, 140)

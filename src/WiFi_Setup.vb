@@ -142,8 +142,8 @@ Public Class WiFi_Setup
 
     Private Sub gridSetup()
         WiFi_WriteGrid.ColumnCount = 1
-        WiFi_WriteGrid.VirtualMode = True
         WiFi_WriteGrid.AllowUserToAddRows = False
+        WiFi_WriteGrid.RowCount = 6
         WiFi_WriteGrid.RowHeadersVisible = False
         WiFi_WriteGrid.BackgroundColor = Color.White
         WiFi_WriteGrid.BorderStyle = BorderStyle.None
