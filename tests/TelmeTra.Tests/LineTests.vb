@@ -197,6 +197,16 @@ Group = 002 M=001 P=100 S=3/02.00
             rig.SendText(": text" & vbLf)
             Assert.True(rig.Pump(3, Function() rig.Form.RichTextBox2.Text.Contains(": text")))
             Assert.Contains("2= 55%", rig.Log("HumLog"))
+            ' Stored records: a valve record (f) of node 3 and a humidity record (h), 34 bytes each.
+            Dim rec(33) As Byte
+            rec(0) = AscW("f") : rec(1) = 14 : rec(2) = &H38 : rec(3) = &H31 : rec(7) = 3 : rec(12) = 1 : rec(13) = 60 : rec(32) = 5
+            rig.Send(rec)
+            Assert.True(rig.Pump(2, Function() rig.Form.Stored_Records_textbox.Visible And rig.Form.Stored_Records_textbox.Text = "4"))
+            Assert.Contains("14-" & Date.Today.ToString("MM") & " 07:00:00 | MV |", rig.Log("VaneLog"))
+            rec = New Byte(33) {}
+            rec(0) = AscW("h") : rec(1) = 14 : rec(2) = &H38 : rec(3) = &H31 : rec(4) = 2 : rec(5) = 61 : rec(32) = 2
+            rig.Send(rec)
+            Assert.True(rig.Pump(2, Function() rig.Log("HumLog").Contains("07:00:00% |  2= 61% |")))
             Assert.Contains("> mail sent", rig.Log("email_Log"))
         End Using
     End Sub
