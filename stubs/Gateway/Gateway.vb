@@ -56,7 +56,10 @@ Module Gateway
         Console.WriteLine("gateway on " & args(0) & ", nodes " & String.Join(" ", Nodes.Keys))
         Dim buf As New List(Of Byte)
         Dim last = Date.Now
+        Dim read = File.GetLastWriteTime(args(1))
         Do
+            ' Valves and nodes that the program saves to its ini join the installation.
+            If File.GetLastWriteTime(args(1)) <> read Then read = File.GetLastWriteTime(args(1)) : Load(args(1))
             Try
                 buf.Add(CByte(Port.ReadByte()))
                 last = Date.Now
