@@ -396,7 +396,7 @@ Module Gateway
 
     ''' <summary>
     ''' The nodes run the programme they hold on their own clocks; a step that starts or a valve
-    ''' that stops is reported as the node's record (f).
+    ''' that stops is reported as the node's record (f), which the program logs.
     ''' </summary>
     Sub Run_programmes()
         For Each n In Nodes.Values
@@ -421,6 +421,7 @@ Module Gateway
                 Valve_fields(n, f, 12)
                 f(32) = 1
                 Send(f)
+                Valves(n) ' the same states again, now as old news, for the map's colours
             End If
         Next
     End Sub
