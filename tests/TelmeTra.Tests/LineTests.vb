@@ -67,6 +67,9 @@ Group = 002 M=001 P=100 S=3/02.00
             rig.Must({19, 29, 65, AscW("f"), AscW("a"), AscW("r"), AscW("m"), 0})
             rig.Must({19, 29, 69, AscW("a"), AscW("@")})
             rig.Must({20, 24, 0, 30, 0})
+            Rig.Click(rig.Form.Settings_panel_exit)
+            Assert.False(rig.Form.Settings_panel.Visible)
+            Rig.Click(rig.Form.ΡΥΘΜΙΣΕΙΣΕΓΚΑΤΑΣΤΑΣΗΣToolStripMenuItem)
             Rig.Click(rig.Form.Parameter_send_Button)
             Assert.False(rig.Form.Settings_panel.Visible)
             ' Time, flow settings 20/20, 100 %, options, day, NEXTRFS, 10/2 and 12/2, master node 3 valve 1.
