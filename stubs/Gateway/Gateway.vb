@@ -380,7 +380,8 @@ Module Gateway
     Sub Report()
         Polls += 1
         For Each n In Nodes.Values
-            If n.Changed.Any(Function(c) c) Then Valves(n)
+            ' Valves that switched at once; running ones every 5 s, so their time left counts down.
+            If n.Changed.Any(Function(c) c) Or (Polls Mod 5 = 0 And n.Until.Any(Function(u) u > n.Clock())) Then Valves(n)
         Next
         If Polls Mod 10 = 0 Then
             Dim g As New List(Of Byte) From {Asc("g"), 0}
