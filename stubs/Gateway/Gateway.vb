@@ -133,8 +133,6 @@ Module Gateway
             Case 2 ' time broadcast
                 For Each n In Nodes.Values
                     Set_time(n, f)
-                    Status(n)
-                    If (f(14) And 16) > 0 Then Next_runs(n)
                 Next
             Case 3
                 Node_frame(f)
@@ -215,8 +213,6 @@ Module Gateway
             Case 4 ' operating settings and time
                 n.Settings = f.Skip(6).Take(16).ToArray()
                 Set_time(n, f)
-                Status(n)
-                If (f(14) And 16) > 0 Then Next_runs(n)
             Case 3
                 Command(n, f)
         End Select
@@ -271,8 +267,11 @@ Module Gateway
         End If
     End Sub
 
+    ''' <summary>A time frame sets the node's clock; it answers its status, and its next runs when the flags ask (NEXTRFS).</summary>
     Sub Set_time(n As Node, f As Byte())
         n.Offset = (f(6) + f(7) * 256) * 2 - Date.Now.TimeOfDay.TotalSeconds
+        Status(n)
+        If (f(14) And 16) > 0 Then Next_runs(n)
     End Sub
 
     ''' <summary>Does the step run on the day that is the given number of days from today?</summary>
@@ -353,7 +352,11 @@ Module Gateway
     Function Near(n As Node) As List(Of Tuple(Of Byte, Byte))
         Dim all = Nodes.Values.Where(Function(o) o.No <> n.No).Select(Function(o) Tuple.Create(o.No, Distance(n.X, n.Y, o.X, o.Y))).ToList()
         all.Add(Tuple.Create(1, Distance(n.X, n.Y, GateX, GateY)))
-        Return all.OrderBy(Function(t) t.Item2).Select(Function(t) Tuple.Create(CByte(t.Item1), CByte(Math.Min(120, 20 + t.Item2 \ 10)))).ToList()
+        Return all.OrderBy(Function(t) t.Item2).Select(Function(t) Tuple.Create(CByte(t.Item1), Signal(t.Item2))).ToList()
+    End Function
+
+    Function Signal(distance As Integer) As Byte
+        Return CByte(Math.Min(120, 20 + distance \ 10))
     End Function
 
     Function Distance(x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer) As Integer
@@ -371,7 +374,7 @@ Module Gateway
         Next
         Dim y As New List(Of Byte) From {Asc("Y"), 0}
         For Each n In Nodes.Values.OrderBy(Function(o) Distance(o.X, o.Y, GateX, GateY)).Take(8)
-            y.AddRange({0, n.No, CByte(Math.Min(120, 20 + Distance(n.X, n.Y, GateX, GateY) \ 10))})
+            y.AddRange({0, n.No, Signal(Distance(n.X, n.Y, GateX, GateY))})
         Next
         y(1) = y.Count - 2 : Send(y.ToArray())
     End Sub
