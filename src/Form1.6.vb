@@ -454,7 +454,9 @@ Partial Public Class Form1
         ' The terminal reads the same port, so this form neither reads nor sends while it is open.
         Timer1.Stop()
         Timer2.Stop()
-        HEXTERM.ShowDialog()
+        Using Term As New HEXTERM
+            Term.ShowDialog()
+        End Using
         Timer1.Start()
         Timer2.Start()
     End Sub

@@ -122,7 +122,7 @@ Partial Class HEXTERM
         Me.Group_Internet.Controls.Add(Me.Button2)
         Me.Group_Internet.Location = New System.Drawing.Point(593, 12)
         Me.Group_Internet.Name = "Group_Internet"
-        Me.Group_Internet.Size = New System.Drawing.Size(320, 54)
+        Me.Group_Internet.Size = New System.Drawing.Size(240, 54)
         Me.Group_Internet.TabIndex = 5
         Me.Group_Internet.TabStop = False
         Me.Group_Internet.Text = "Internet"

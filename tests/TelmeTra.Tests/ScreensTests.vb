@@ -69,13 +69,25 @@ Public Class ScreensTests
                                       Rig.Click(h.LoadToolStripMenuItem)
                                       seen.Add(h.Controls("textb3").Text)
                                       h.Width = 1500
-                                      seen.Add(h.RichTextBox1.Width & " " & h.Box_COM_Send_Data.Left & " " & h.Group_Internet.Left)
+                                      seen.Add(h.RichTextBox1.Width & " " & h.Box_COM_Send_Data.Left & " " & h.Group_Internet.Left & " " & (h.Group_Internet.Right < h.Box_COM_Send_Data.Left))
                                       h.Controls("textb4").Text = "AA"
                                       f.Close()
                                   End Sub)
             Rig.Click(rig.Form.HEXTERMToolStripMenuItem)
-            Assert.Equal({"False False 0A 04 FF FF 20 01", "0A-04-FF-FF-20-01-48-45-4C-4C-4F", "0A 04 FF FF 20 01|52 02 00 07 |", "0", "01 02", "909 1070 740"}, seen)
+            Assert.Equal({"False False 0A 04 FF FF 20 01", "0A-04-FF-FF-20-01-48-45-4C-4C-4F", "0A 04 FF FF 20 01|52 02 00 07 |", "0", "01 02", "909 1070 740 True"}, seen)
             Assert.Equal({"25 04 5A 55 00 00", "0A 04 FF FF 20 01", "01 02", "AA"}, File.ReadAllLines(Path.Combine(rig.Folder, "Testdata.txt")).Take(4))
+            ' A second opening sends and keeps what its own lines hold.
+            Rig.OnForm("HEXTERM", Sub(f)
+                                      f.Controls("textb7").Text = "15 01 04"
+                                      rig.Received.Clear()
+                                      Rig.Click(f.Controls("Butt7"))
+                                      rig.Pump(0.3)
+                                      seen.Add(BitConverter.ToString(rig.Received.ToArray()))
+                                      f.Close()
+                                  End Sub)
+            Rig.Click(rig.Form.HEXTERMToolStripMenuItem)
+            Assert.Equal("15-01-04", seen.Last())
+            Assert.Equal("15 01 04", File.ReadAllLines(Path.Combine(rig.Folder, "Testdata.txt"))(6))
             Assert.True(rig.Form.Timer1.Enabled And rig.Form.Timer2.Enabled)
         End Using
     End Sub
