@@ -319,9 +319,9 @@ Partial Public Class Form1
         wait(200)  ' short delay
 
         Show_nodes_and_vanes()
-
+        PictureBox1.Refresh()
+        wait(100) ' let locations rfs
         If Show_Lines.Checked And Show_vanes.Checked Then
-            wait(100) ' let locations rfs
             Draw_vane_Lines()
         End If
         If Show_nodes.Checked Then Draw_node_Lines()
@@ -439,6 +439,7 @@ Partial Public Class Form1
         If n > 1 Then
             Ninfo(n) = New Label
             Ninfo(n).BackColor = Color.White
+            Ninfo(n).Font = New System.Drawing.Font("Arial", 8.0!)
             Ninfo(n).Location = New Point(Node_Location(n).X, Node_Location(n).Y + 30)
             Ninfo(n).Name = "Ninfo" & n
             Ninfo(n).Size = New Size(29, 13)

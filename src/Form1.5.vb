@@ -528,7 +528,7 @@ Partial Public Class Form1
         End If
     End Sub
     ''' <summary>
-    ''' Shows TXbuff(1) bytes, and only while test mode is checked.
+    ''' Shows the TXbuff(1) + 2 bytes that sent_TXbuff writes, and only while test mode is checked.
     ''' </summary>
     Private Sub Rtb2_TXbuff()
         Dim datalen As Byte
@@ -539,7 +539,7 @@ Partial Public Class Form1
         If Test_Mode_CheckBox.Checked = True Then
             RichTextBox2.SelectionColor = Color.Blue
             RichTextBox2.SelectionFont = New Font("Tahoma", 7, FontStyle.Regular)
-            For inx = 0 To datalen - 1
+            For inx = 0 To datalen + 1
                 Hex = TXbuff(inx).ToString("X")
                 If Hex.Length = 1 Then
                     Hex = "0" & Hex

@@ -514,13 +514,13 @@ X:
                                 If VaneNextLabels(VaneIndex) IsNot Nothing Then
                                     VaneNextLabels(VaneIndex).Text = message
                                 End If
-                            Next
 
-                            If List_next_Vane.Checked = True Or Test_Mode_CheckBox.Checked = True Then
-                                message = "> Next for Vane " & VaneIndex & " = " & message
-                                RichTextBox2.AppendText(message + vbCrLf)
-                                RichTextBox2.ScrollToCaret()
-                            End If
+                                If List_next_Vane.Checked = True Or Test_Mode_CheckBox.Checked = True Then
+                                    message = "> Next for Vane " & VaneIndex & " = " & message
+                                    RichTextBox2.AppendText(message + vbCrLf)
+                                    RichTextBox2.ScrollToCaret()
+                                End If
+                            Next
 
                         Case 4
 

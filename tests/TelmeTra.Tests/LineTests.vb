@@ -151,8 +151,11 @@ Group = 002 M=001 P=100 S=3/02.00
             Rig.Raise(rig.Plan("1"), "OnClick", Rig.Mouse(MouseButtons.Right))
             Rig.Click(rig.Form.VCP_Vave_off)
             rig.Must({3, 24, 0, 2, 2, 3, 3, 1}, 9)
+            rig.Form.Test_Mode_CheckBox.Checked = True
             Rig.Raise(rig.Plan("Node2"), "OnMouseDown", Rig.Mouse(MouseButtons.Right))
             rig.Must({3, 6, 0, 2, 2, 3, 8}, 9)
+            ' Test Mode shows the whole frame that went out, its command byte included.
+            Assert.Contains("03 06 00 02 02 03 08 00 " & vbLf, rig.Form.RichTextBox2.Text.Replace(vbCr, ""))
             rig.Form.Set_Hum_Sensor.Checked = True
             Rig.Raise(rig.Plan("Node2"), "OnMouseDown", Rig.Mouse(MouseButtons.Right))
             Assert.True(rig.Form.Hum_Set_Panel.Visible)
@@ -189,9 +192,11 @@ Group = 002 M=001 P=100 S=3/02.00
             Assert.Equal("02:00", CType(rig.Field("VaneDurLabels"), Label())(1).Text)
             Assert.Equal("12", CType(rig.Field("Vlit"), Label())(1).Text)
             Assert.Contains("|  1", rig.Log("VaneLog").Replace("| 1", "|  1"))
-            ' Next run of valve 2 (slot 2): tomorrow 07:00.
+            ' Next run of valve 2 (slot 2): tomorrow 07:00; valve 1 has none. Each gets its line.
+            rig.Form.List_next_Vane.Checked = True
             rig.Node_says("R"c, 2, 0, 0, 0, 3, 0, 0, 0, 0, 0, 0, 99, &H38, &H31, 1, 0, 0, 99, 0, 0, 99)
             Assert.True(rig.Pump(2, Function() CType(rig.Field("VaneNextLabels"), Label())(2).Text.Contains("07:00")))
+            Assert.Matches("> Next for Vane 1 = --- --:--\n> Next for Vane 2 =  1\+ +07:00:00\n", rig.Form.RichTextBox2.Text.Replace(vbCr, ""))
             rig.Form.Show_humidity.Checked = True
             rig.Node_says("R"c, 2, 0, 0, 0, 6, 55, 0)
             Assert.True(rig.Pump(2, Function() rig.Plan("Ninfo2").Text = "55%"))
