@@ -619,6 +619,7 @@ Partial Public Class Form1
     Private Sub Opendb()
         Dim dbox As New Form4
         dbox.ShowDialog()
+        dbox.Dispose()
         ' The file is saved and the execution list and node steps are rebuilt only when the dialog
         ' set SaveRFS. The flag is then cleared for the next dialog.
         If SaveRFS Then

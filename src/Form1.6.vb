@@ -377,7 +377,7 @@ Partial Public Class Form1
     Private Sub Load_other_log_Click(sender As Object, e As EventArgs) Handles Load_other_log.Click
         Dim openfd1 As New OpenFileDialog
         openfd1.InitialDirectory = Logs_dir
-        openfd1.Filter = "(VaneLog*.TXT)|VaneLog*.txt"
+        openfd1.Filter = "(VaneLog*.TXT)|VaneLog*.TXT"
 
         If openfd1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             If openfd1.FileName <> "" Then

@@ -262,6 +262,14 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
         If opendialog.ShowDialog() = DialogResult.OK Then
             If opendialog.FileName <> "" Then
                 LoadiniFile(opendialog.FileName)
+                ' The controls on the map take the loaded places; Refreshnet puts their labels by them.
+                For n As Integer = 1 To Maxnodes
+                    If node_Box(n) IsNot Nothing Then node_Box(n).Location = Node_Location(n)
+                Next
+                For v As Integer = 1 To Vane_no - 1
+                    If Vane(v) IsNot Nothing Then Vane(v).Location = vanepar(v).Location
+                Next
+                Refreshnet()
             End If
         End If
     End Sub

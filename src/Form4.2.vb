@@ -170,17 +170,20 @@ Public Class Form4
         Dim newgroup As New Wprogramm
         newgroup = Nothing
         Dim groupnr As Integer = 1
-        ' Writes grid row k back to Grouppar(k + 1). Deleting a row therefore moves every later
-        ' group down one number on save. For example, after deleting row 2, row 3's data is stored
-        ' as group 2.
+        ' Writes grid row k back to Grouppar(k + 1) and empties the groups after the last row, so
+        ' Saveprogram skips them. Deleting a row therefore moves every later group down one number
+        ' on save. For example, after deleting row 2, row 3's data is stored as group 2.
         For Each rw As DataGridViewRow In DGVgroups.Rows
             If rw.IsNewRow Then
-                Exit Sub
+                Exit For
             End If
             Integer.TryParse(rw.Cells(1).Value, Grouppar(groupnr).Multi)
             Integer.TryParse(rw.Cells(2).Value, Grouppar(groupnr).Vperc)
             Grouppar(groupnr).Vstring = rw.Cells(3).Value
             groupnr += 1
+        Next
+        For groupnr = groupnr To UBound(Grouppar)
+            Grouppar(groupnr).Vstring = ""
         Next
 
 

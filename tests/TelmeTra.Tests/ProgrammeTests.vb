@@ -72,6 +72,9 @@ Group = 002 M=001 P=090 S=3/02.00
                                     Rig.Click(ed.CMS_Delete_Prog_row)
                                     ed.CMS_Delete_Prog_row.Close()
                                     ed.DGV_UVanes.Rows(0).Cells(1).Value = "north"
+                                    Rig.Raise(ed.DGVgroups, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(1, 0, 5, 5, Rig.Mouse(MouseButtons.Right)))
+                                    Rig.Click(ed.CMS_delete_group_row)
+                                    ed.CMS_delete_group_row.Close()
                                     ed.Global_percent.Text = "90"
                                     Rig.Answer(DialogResult.Yes)
                                     Rig.Answer(DialogResult.OK)
@@ -81,6 +84,8 @@ Group = 002 M=001 P=090 S=3/02.00
             Assert.Equal({"2 07:00 50 2 3", "3/02.00 first 80", " HH:mm"}, seen)
             Assert.Equal("2 07:00 50 2 3;2 08:30 40 1 1", Programme(rig))
             Assert.Contains("G 2  T 08:30  D 40", File.ReadAllText(Path.Combine(rig.Folder, "Telmetra.prg")))
+            ' The deleted group row 1 is gone: group 2 is saved as group 1, and only once.
+            Assert.EndsWith("Group = 001 M=001 P=090 S=3/02.00" & vbCrLf, File.ReadAllText(Path.Combine(rig.Folder, "Telmetra.prg")))
             Assert.Equal("north", TelmeTra.GlobalVariables.vanepar(1).Vdescr)
             Assert.Equal("90", TelmeTra.GlobalVariables.G_percent)
             Rig.Click(rig.Form.List_per_Hour)
