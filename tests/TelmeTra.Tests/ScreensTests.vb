@@ -96,10 +96,7 @@ Public Class ScreensTests
     Public Sub Port_dialog_lists_ports_cancel_keeps_the_port_ok_reopens_the_chosen_one()
         Using rig As New Rig(Ini)
             Dim usb = Path.Combine(rig.Folder, "USB")
-            Using pair = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("socat", "pty,raw,echo=0,link=/dev/ttyUSB42 pty,raw,echo=0,link=" & usb) With {.UseShellExecute = False})
-                While Not File.Exists(usb) Or Not File.Exists("/dev/ttyUSB42")
-                    Threading.Thread.Sleep(20)
-                End While
+            Using pair = Rig.Pair("/dev/ttyUSB42", usb)
                 Dim lists As New List(Of String)
                 Rig.OnForm("ComPort", Sub(f)
                                           Dim c = DirectCast(f, TelmeTra.ComPort)
