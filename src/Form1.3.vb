@@ -351,14 +351,14 @@ Partial Public Class Form1
                 If Show_nodes.Checked Then
                     node_Box(n).Visible = True
                     If Show_info.Checked Then
-                        Ninfo(n).Location = New Point(Node_Location(n).X, Node_Location(n).Y + 30)
+                        If n > 1 Then Ninfo(n).Location = New Point(Node_Location(n).X, Node_Location(n).Y + 30)
                         If n > 1 Then Ninfo(n).Visible = True
-                    Else
+                    ElseIf n > 1 Then
                         Ninfo(n).Visible = False
                     End If
                 Else   ''--- don't show nodes & info (net  17/2/18)
                     node_Box(n).Visible = False
-                    Ninfo(n).Visible = False
+                    If n > 1 Then Ninfo(n).Visible = False
                 End If
 
                 ' A step digit of 0 still creates the vane controls but keeps them hidden.
@@ -624,9 +624,9 @@ Partial Public Class Form1
 
     Private Sub VCP_Vave_on_Click(sender As Object, e As EventArgs) Handles VCP_Vave_on.Click
         Dim xx As Short
-        xx = VCP_Vave_on_time.Text
-        ' Times from 1 to 19 are raised to 20, and the box shows the change. Zero or less is
-        ' passed on unchanged.
+        xx = to_int(VCP_Vave_on_time.Text, 0)
+        ' Times from 1 to 19 are raised to 20, and the box shows the change. Zero or less, and
+        ' a box that holds no whole number, which counts as 0, are passed on unchanged.
         If xx > 0 And xx < 20 Then xx = 20 : VCP_Vave_on_time.Text = 20
         Turn_on_Vane(usednn, xx)
         Vane_control_Panel.Visible = False

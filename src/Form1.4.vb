@@ -59,6 +59,7 @@ Partial Public Class Form1
                 End If
             End If
         Next
+        p.Dispose() : Canvas.Dispose()
 
     End Sub
     Private Sub Draw_node_Lines()
@@ -106,6 +107,7 @@ Partial Public Class Form1
                 End If
             End If
         Next
+        p.Dispose() : myArrowCap.Dispose() : myArrowPath.Dispose() : Canvas.Dispose()
         ' The legend is shown only when at least one link was drawn.
         If started = 0 Then
             ColorPanel.Visible = False
@@ -121,6 +123,7 @@ Partial Public Class Form1
             If OpenFileDialog1.FileName <> "" Then
                 picturefile = OpenFileDialog1.FileName
                 mapimage = New System.Drawing.Bitmap(OpenFileDialog1.FileName)
+                If PictureBox1.BackgroundImage IsNot Nothing Then PictureBox1.BackgroundImage.Dispose()
                 PictureBox1.BackgroundImage = mapimage
             End If
             If OpenFileDialog1.FileName <> "" Then FileClose(1)
@@ -132,6 +135,7 @@ Partial Public Class Form1
             Try
                 ' A missing or unreadable picture leaves the current background.
                 mapimage = New System.Drawing.Bitmap(picturefile)
+                If PictureBox1.BackgroundImage IsNot Nothing Then PictureBox1.BackgroundImage.Dispose()
                 PictureBox1.BackgroundImage = mapimage
             Catch ex As Exception
             End Try
@@ -283,9 +287,10 @@ Partial Public Class Form1
             ' Vnode holds node*10 + valve, e.g. 23 is valve 3 on node 2.
             vane_id = Exelist_vane(j) : Vaneb = vanepar(vane_id).Vnode : vane_id = Vaneb Mod 10 : Node = Vaneb / 10
             count = Node_steps_cnt(Node)
-            ' A node keeps at most 80 real steps; further entries for it are dropped.
+            ' A node keeps at most 80 real steps; further entries for it are dropped, as are steps
+            ' of a valve whose valve digit is 0, which the node has no output for.
             If count < 80 Then
-                If dur > 0 Then
+                If dur > 0 And vane_id > 0 Then
                     Node_Prg_time(Node, count) = Time : Node_Prg_vane(Node, count) = vane_id : Node_Prg_Vanno(Node, count) = Exelist_vane(j) : Node_Prg_dur(Node, count) = dur
                     Node_Prg_day(Node, count) = Exelist_Day(j)
                     Node_Prg_Every(Node, count) = Exelist_Every(j)
@@ -304,7 +309,7 @@ Partial Public Class Form1
                     count = Node_steps_cnt(Node)
                     Node_steps_cnt(Node) = Node_steps_cnt(Node) + 1
                     Node_Prg_time(Node, count) = 131070 : Node_Prg_vane(Node, count) = vane_id
-                    Node_Prg_Vanno(Node, count) = Exelist_vane(j) : Node_Prg_dur(Node, count) = 32766
+                    Node_Prg_Vanno(Node, count) = Node_vane(Node, vane_id) : Node_Prg_dur(Node, count) = 32766
                 End If
             Next
             ' The stored count includes fillers, so a node with no real steps still has four steps
@@ -314,8 +319,7 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' Parses "valve/duration" pairs separated by any of / = _ or space into value; valuesize ends
-    ''' as the last index filled. On an empty string value and valuesize keep their previous
-    ''' contents.
+    ''' as the last index filled. An empty string sets valuesize to -1, so no pair is read.
     ''' </summary>
     Private Sub Vstring_To_array(path As String)
         Dim i As Int16 : Dim SplitTheseStrings As String()
@@ -335,6 +339,8 @@ Partial Public Class Form1
                 End If
                 i = i + 1
             Next : valuesize = i - 1
+        Else
+            valuesize = -1
         End If
         For i = 0 To valuesize : Debug.WriteLine(value(i)) : Next
     End Sub

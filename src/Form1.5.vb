@@ -75,7 +75,8 @@ Partial Public Class Form1
         'End of send list check if all send 
         Dim all_done As Byte = 0
         For n = 1 To Maxnodes
-            If boxB(n) IsNot Nothing Then
+            ' Only nodes of this run count; rows of earlier runs keep their boxes in the arrays.
+            If boxB(n) IsNot Nothing And Node_state(n) > 0 Then
                 If boxC(n).Text = "OK" Then
                 Else
                     all_done = 1
@@ -217,23 +218,23 @@ Partial Public Class Form1
         remove_Node_boxes()
     End Sub
     ''' <summary>
-    ''' Removes the title row (index 0) and every node row from the panel. The arrays keep their
-    ''' references.
+    ''' Removes the title row (index 0) and every node row from the panel and disposes them. The
+    ''' arrays keep their references.
     ''' </summary>
     Public Sub remove_Node_boxes()
         Dim m As Byte
         For m = 0 To Maxnodes
             If boxA(m) IsNot Nothing Then
-                Send_progarm_panel.Controls.Remove(boxA(m))
+                Send_progarm_panel.Controls.Remove(boxA(m)) : boxA(m).Dispose()
             End If
             If boxB(m) IsNot Nothing Then
-                Send_progarm_panel.Controls.Remove(boxB(m))
+                Send_progarm_panel.Controls.Remove(boxB(m)) : boxB(m).Dispose()
             End If
             If boxC(m) IsNot Nothing Then
-                Send_progarm_panel.Controls.Remove(boxC(m))
+                Send_progarm_panel.Controls.Remove(boxC(m)) : boxC(m).Dispose()
             End If
             If boxD(m) IsNot Nothing Then
-                Send_progarm_panel.Controls.Remove(boxD(m))
+                Send_progarm_panel.Controls.Remove(boxD(m)) : boxD(m).Dispose()
             End If
 
         Next

@@ -406,7 +406,7 @@ Partial Public Class Form1
         Try
             If Not SerialPort1.IsOpen Then
                 GlobalVariables.SerialPort1.PortName = Porta
-                GlobalVariables.SerialPort1.BaudRate = 19200
+                GlobalVariables.SerialPort1.BaudRate = Baudrate
                 GlobalVariables.SerialPort1.Parity = Parity.None
                 GlobalVariables.SerialPort1.DataBits = 8
                 GlobalVariables.SerialPort1.StopBits = StopBits.One

@@ -327,7 +327,6 @@ X:
 
                                 GlobalVariables.vanepar(VaneIndex).Vdur_C = RxbuffLH(9 + i * 5) * 2
                                 GlobalVariables.vanepar(VaneIndex).Vlit_C = RxbuffLH(11 + i * 5)
-                                GlobalVariables.vanepar(VaneIndex).Vstatus = Status
                                 GlobalVariables.vanepar(VaneIndex).Log_time = DateTime.Now.ToString("dd/MM HH:mm:ss")
 
                                 Last_Vstatus = GlobalVariables.vanepar(VaneIndex).Vstatus
@@ -530,7 +529,7 @@ X:
 
 
                             Node_Humidity(NodeIndex) = RxbuffLH(8)
-                            If Show_humidity.Checked = True Then
+                            If Show_humidity.Checked = True And Ninfo(NodeIndex) IsNot Nothing Then
                                 Ninfo(NodeIndex).Text = Node_Humidity(NodeIndex) & "%"
                             End If
 

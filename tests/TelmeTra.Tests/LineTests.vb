@@ -17,7 +17,8 @@ Group = 002 M=001 P=100 S=3/02.00
 
     <Fact>
     Public Sub Send_programme_fills_the_panel_from_the_acks_and_closes_then_resends_all()
-        Using rig As New Rig(Ini, Prg)
+        ' Valve 4 is parked on node 2 with valve digit 0: the node gets no step for it.
+        Using rig As New Rig(Ini & "Vane = V=004 X=0200 Y=0300 N=020 I=000 A=000 P=000 T=000 H=000 S=000 W=00 D=parked" & vbLf, Prg.Replace("S=3/02.00", "S=3/02.00 4/05.00"))
             rig.Status(2) : rig.Status(3) : rig.Pump(1)
             Rig.Click(rig.Form.Send_programm_MenuItem)
             Assert.True(rig.Form.Send_progarm_panel.Visible)
@@ -31,6 +32,13 @@ Group = 002 M=001 P=100 S=3/02.00
             ' Node 3 carries the master valve: last packet 128 + master 64.
             rig.Must({3, 24, 0, 3, 0, &HC1}, 9)
             rig.Ack(3)
+            Assert.True(rig.Pump(9, Function() Not rig.Form.Send_progarm_panel.Visible))
+            ' Node 3 falls silent: the settings then go to node 2 alone, and its ack ends the run.
+            CType(rig.Field("Node_ComTimeout"), Short())(3) = 0
+            Rig.Click(rig.Form.ΡΥΘΜΙΣΕΙΣΕΓΚΑΤΑΣΤΑΣΗΣToolStripMenuItem)
+            Rig.Click(rig.Form.Parameter_send_Button)
+            rig.Must({3, 24, 0, 2, 2, 4}, 9)
+            rig.Ack(2)
             Assert.True(rig.Pump(9, Function() Not rig.Form.Send_progarm_panel.Visible))
             rig.Received.Clear()
             rig.Form.ΕΠΑΝΑ_ΑΠΟΣΤΟΛΗToolStripMenuItem.PerformClick()
@@ -148,6 +156,11 @@ Group = 002 M=001 P=100 S=3/02.00
             Rig.Click(rig.Form.VCP_Vave_on)
             ' Valve 1 of node 2 on for 30 x 2 s.
             rig.Must({3, 24, 0, 2, 2, 3, 2, 1, 30, 0}, 9)
+            ' An empty time box goes out as 0.
+            Rig.Raise(rig.Plan("1"), "OnClick", Rig.Mouse(MouseButtons.Right))
+            rig.Form.VCP_Vave_on_time.Text = ""
+            Rig.Click(rig.Form.VCP_Vave_on)
+            rig.Must({3, 24, 0, 2, 2, 3, 2, 1, 0, 0}, 9)
             Rig.Raise(rig.Plan("1"), "OnClick", Rig.Mouse(MouseButtons.Right))
             Rig.Click(rig.Form.VCP_Vave_off)
             rig.Must({3, 24, 0, 2, 2, 3, 3, 1}, 9)
@@ -198,6 +211,8 @@ Group = 002 M=001 P=100 S=3/02.00
             Assert.True(rig.Pump(2, Function() CType(rig.Field("VaneNextLabels"), Label())(2).Text.Contains("07:00")))
             Assert.Matches("> Next for Vane 1 = --- --:--\n> Next for Vane 2 =  1\+ +07:00:00\n", rig.Form.RichTextBox2.Text.Replace(vbCr, ""))
             rig.Form.Show_humidity.Checked = True
+            ' The gate has no info label to show its humidity on.
+            rig.Node_says("R"c, 1, 0, 0, 0, 6, 40, 0)
             rig.Node_says("R"c, 2, 0, 0, 0, 6, 55, 0)
             Assert.True(rig.Pump(2, Function() rig.Plan("Ninfo2").Text = "55%"))
             rig.Send(AscW("g"), 3, 2, 55, 0)

@@ -67,7 +67,7 @@ Group = 002 M=001 P=090 S=3/02.00
                                     seen.Add(ed.PROGRAM.Rows(0).ErrorText)
                                     ed.PROGRAM.CancelEdit()
                                     ed.PROGRAM.Rows(0).ErrorText = ""
-                                    ed.PROGRAM.Rows.Insert(2, "2", "08:30", "40", "1", "1")
+                                    ed.PROGRAM.Rows.Insert(2, "1", "08:30", "40", "1", "1")
                                     Rig.Raise(ed.PROGRAM, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(1, 0, 5, 5, Rig.Mouse(MouseButtons.Right)))
                                     Rig.Click(ed.CMS_Delete_Prog_row)
                                     ed.CMS_Delete_Prog_row.Close()
@@ -82,12 +82,13 @@ Group = 002 M=001 P=090 S=3/02.00
                                 End Sub)
             Rig.Click(rig.Form.ΣΥΝΤΑΞΗΠΡΟΓΡΑΜΜΑΤΟΣToolStripMenuItem)
             Assert.Equal({"2 07:00 50 2 3", "3/02.00 first 80", " HH:mm"}, seen)
-            Assert.Equal("2 07:00 50 2 3;2 08:30 40 1 1", Programme(rig))
-            Assert.Contains("G 2  T 08:30  D 40", File.ReadAllText(Path.Combine(rig.Folder, "Telmetra.prg")))
+            Assert.Equal("2 07:00 50 2 3;1 08:30 40 1 1", Programme(rig))
+            Assert.Contains("G 1  T 08:30  D 40", File.ReadAllText(Path.Combine(rig.Folder, "Telmetra.prg")))
             ' The deleted group row 1 is gone: group 2 is saved as group 1, and only once.
             Assert.EndsWith("Group = 001 M=001 P=090 S=3/02.00" & vbCrLf, File.ReadAllText(Path.Combine(rig.Folder, "Telmetra.prg")))
             Assert.Equal("north", TelmeTra.GlobalVariables.vanepar(1).Vdescr)
             Assert.Equal("90", TelmeTra.GlobalVariables.G_percent)
+            ' Group 2 has no valves after the deletion; the new row runs group 1.
             Rig.Click(rig.Form.List_per_Hour)
             Assert.Contains("08:30", rig.Form.Programm_RichTextBox.Text)
             ' No keeps the programme as it was.
@@ -97,20 +98,22 @@ Group = 002 M=001 P=090 S=3/02.00
                                     f.Close()
                                 End Sub)
             Rig.Click(rig.Form.ΣΥΝΤΑΞΗΠΡΟΓΡΑΜΜΑΤΟΣToolStripMenuItem)
-            Assert.Equal("2 07:00 50 2 3;2 08:30 40 1 1", Programme(rig))
+            Assert.Equal("2 07:00 50 2 3;1 08:30 40 1 1", Programme(rig))
         End Using
     End Sub
 
     <Fact>
     Public Sub Listings_by_time_valve_and_node_use_lanes_and_percentages_and_leave_out_short_steps()
         ' Global 50 % and row 50 %: 600 s become 150 s; 30 s become 7 s and are left out. Two lanes.
-        Using rig As New Rig(Ini.Replace("Gpercent = 80", "Gpercent = 50"), "Prog = 1  G 1  T 06:00  D 50  E 1  W 1    " & vbLf & "Group = 001 M=002 P=100 S=1/10.00 2/10.00 3/0.30 1/10.00" & vbLf)
+        ' Group 2 has no valves, so its programme adds no rows.
+        Using rig As New Rig(Ini.Replace("Gpercent = 80", "Gpercent = 50"), "Prog = 1  G 1  T 06:00  D 50  E 1  W 1    " & vbLf & "Prog = 2  G 2  T 08:00  D 50  E 1  W 1    " & vbLf & "Group = 001 M=002 P=100 S=1/10.00 2/10.00 3/0.30 1/10.00" & vbLf & "Group = 002 M=001 P=100 S=" & vbLf)
             Rig.Click(rig.Form.List_per_Hour)
             Dim rows = rig.Form.Programm_RichTextBox.Lines.Where(Function(l) l.StartsWith("  1 |")).ToList()
             ' Both lanes start after the 10 s pause; the third step takes the lane that frees first.
             Assert.Equal({"  1 | 2 |   1 |  1 |  1 |  06:00:10 | 00:02:30 |  06:02:40",
                           "  1 | 2 |   2 |  1 |  1 |  06:00:10 | 00:02:30 |  06:02:40",
                           "  1 | 2 |   1 |  1 |  1 |  06:02:50 | 00:02:30 |  06:05:20"}, rows.Select(Function(r) r.Replace("#", " ")))
+            Assert.DoesNotContain(rig.Form.Programm_RichTextBox.Lines, Function(l) l.StartsWith("  2 |"))
             Rig.Click(rig.Form.List_per_Vane)
             Assert.Contains("    1   1   06:00:10   00:02:30", rig.Form.Programm_RichTextBox.Text)
             Assert.Contains("        2   06:02:50   00:02:30", rig.Form.Programm_RichTextBox.Text)

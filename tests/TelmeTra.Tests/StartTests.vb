@@ -19,7 +19,8 @@ Vane = V=003 X=0260 Y=0240 N=031 I=000 A=000 P=000 T=000 H=000 S=000 W=00 D=mast
 
     <Fact>
     Public Sub Start_reads_the_ini_draws_the_plan_opens_the_port_and_polls()
-        Using rig As New Rig("Porta = COM1" & vbLf & Ini)
+        ' Valve 4 sits on the gate, node 1, which has no info label.
+        Using rig As New Rig("Porta = COM1" & vbLf & Ini & "Vane = V=004 X=0360 Y=0200 N=011 I=000 A=000 P=000 T=000 H=000 S=000 W=00 D=gate" & vbLf)
             Assert.Equal("WiFi-Drip 3710   (Telmetra.prg)  (COM1)", rig.Form.Text)
             Assert.Equal("12", rig.Form.Settings_panel.Controls("Par4").Text)
             Assert.Equal("60", rig.Form.Settings_panel.Controls("Par8").Text)
@@ -28,7 +29,9 @@ Vane = V=003 X=0260 Y=0240 N=031 I=000 A=000 P=000 T=000 H=000 S=000 W=00 D=mast
             Assert.Equal(New Point(160, 220), rig.Plan("2").Location)
             Assert.Equal("1", rig.Plan("1").Text)
             Assert.Equal("MV", rig.Plan("3").Text)
+            Assert.True(rig.Plan("4").Visible)
             Assert.True(TelmeTra.GlobalVariables.SerialPort1.IsOpen)
+            Assert.Equal(115200, TelmeTra.GlobalVariables.SerialPort1.BaudRate)
             rig.Must({&H25, 4, &H5A, &H55, 0, 0}, 12)
         End Using
     End Sub
