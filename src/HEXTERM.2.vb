@@ -204,9 +204,14 @@ Public Class HEXTERM
         RichTextBox1.AppendText(textbox(SerialPortSendbyte).Text) : RichTextBox1.AppendText(vbCrLf)
         RichTextBox1.ScrollToCaret()
         Hexstr = textbox(SerialPortSendbyte).Text
-        str2buffer()
-        ' Only the first length bytes of buffer are sent. The port must already be open.
-        GlobalVariables.SerialPort1.Write(buffer, 0, length)
+        Try
+            str2buffer()
+            ' Only the first length bytes of buffer are sent. A line that is not hex, that holds
+            ' more than 129 bytes, or a closed port shows a message and sends nothing.
+            GlobalVariables.SerialPort1.Write(buffer, 0, length)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
 
     Private Sub str2buffer()    'translate string to buffer arrary

@@ -15,12 +15,13 @@ Public Class HEXTERM
 
     Private Sub SendCOM_Click(sender As Object, e As EventArgs) Handles SendCOM.Click
         Try
-            ' Text is sent upper-cased with no carriage return. A failed write is ignored but
-            ' still echoed below.
+            ' Text is sent upper-cased with no carriage return, and echoed only once written. A
+            ' failed write shows a message.
             ComPort.SerialPort1.Write(UCase(txt_COM_Send.Text))
-        Catch
+            ComPort.data_available = "> " & UCase(txt_COM_Send.Text)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
-        ComPort.data_available = "> " & UCase(txt_COM_Send.Text)
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click

@@ -9,8 +9,8 @@ Public Class WiFi_Setup
     Dim dirCommand As Boolean = False
     Dim dirCounter As Integer
     ''' <summary>
-    ''' gridSetup reads from index 2 and CellLeave writes from index 0, one entry per cell. More
-    ''' than 6 or 8 cells respectively run past the array.
+    ''' gridSetup reads and CellLeave writes from index 2, one entry per cell. More than 6 cells
+    ''' run past the array.
     ''' </summary>
     Dim writeData() As String = {"SSID", "#PASSWORD", "SERVER", "", "QUIT", "DIR", "SCRIPT", "END"}
     ''' <summary>
@@ -70,6 +70,7 @@ Public Class WiFi_Setup
 
 
     Private Sub WiFi_Send_Click(sender As Object, e As EventArgs) Handles WiFi_Send.Click
+        If Not ComPort.SerialPort1.IsOpen Then MessageBox.Show("ΠΡΟΒΛΗΜΑ ΣΤΗΝ ΣΕΙΡΙΑΚΗ ΘΥΡΑ") : Exit Sub
 
         ' Each Sleep blocks the UI thread. With the 80 ms per character below, a 15-character IP
         ' adds 1.2 s on top of the fixed pauses.
@@ -81,7 +82,7 @@ Public Class WiFi_Setup
 
         Dim foo As Char
         Dim count As Integer = 0
-        ' The IP text goes out one character at a time with no carriage return after it.
+        ' The IP text goes out one character at a time, then a carriage return ends it.
         For Each foo In WiFi_IP.Text
             ComPort.SerialPort1.Write(foo)
             Thread.Sleep(80)
@@ -90,6 +91,7 @@ Public Class WiFi_Setup
 
 
         Next
+        ComPort.SerialPort1.Write(vbCr)
 
         'how char of VBcr
         MsgBox(WiFi_IP.Text)
@@ -115,6 +117,7 @@ Public Class WiFi_Setup
     End Sub
 
     Private Sub WiFi_File_Click(sender As Object, e As EventArgs) Handles WiFi_File.Click
+        If Not ComPort.SerialPort1.IsOpen Then MessageBox.Show("ΠΡΟΒΛΗΜΑ ΣΤΗΝ ΣΕΙΡΙΑΚΗ ΘΥΡΑ") : Exit Sub
         onePress = False
         rcb_file.Hide()
         ' Timer2 is disabled first, so its Tick cannot send "Q" while the script command is going
@@ -171,9 +174,8 @@ Public Class WiFi_Setup
         For Each row As DataGridViewRow In WiFi_WriteGrid.Rows
             For Each cell As DataGridViewCell In row.Cells
 
-                ' Here grid cell k writes writeData(k), while gridSetup filled cell k from
-                ' writeData(k + 2).
-                writeData(WiFi_Script_Counter) = cell.Value
+                ' Grid cell k writes writeData(k + 2), where gridSetup filled it from.
+                writeData(WiFi_Script_Counter + 2) = cell.Value
                 WiFi_Script_Counter += 1
             Next
 

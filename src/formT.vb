@@ -54,7 +54,8 @@ Public Class formT
             If Drow.IsNewRow Then Exit Sub
             ' Only technicians write the node back; others keep the stored node.
             If Technician = True Then vanepar(rowno).Vnode = CShort(Drow.Cells(1).Value)
-            ' CShort throws on non-numeric text or values outside -32768 to 32767.
+            ' CShort would throw on non-numeric text or values outside -32768 to 32767, which
+            ' DGV_Vanes_CellValidating keeps out of the cells.
             vanepar(rowno).Minflow = CShort(Drow.Cells(2).Value)
             vanepar(rowno).Maxflow = CShort(Drow.Cells(3).Value)
             vanepar(rowno).PpLit = CShort(Drow.Cells(4).Value)
@@ -66,6 +67,16 @@ Public Class formT
             vanepar(rowno).Vdescr = CStr(Drow.Cells(10).Value)
             rowno += 1
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Cancel keeps the user in a cell of columns 1 to 9 until its text fits CShort in
+    ''' Update_Vanes, so no button meets a value that it cannot take.
+    ''' </summary>
+    Private Sub DGV_Vanes_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles DGV_Vanes.CellValidating
+        Dim number As Short
+        If e.ColumnIndex < 1 Or e.ColumnIndex > 9 Or DGV_Vanes.Rows(e.RowIndex).IsNewRow Then Return
+        If Not Short.TryParse(e.FormattedValue.ToString(), number) Then e.Cancel = True
     End Sub
 
     ''' <summary>

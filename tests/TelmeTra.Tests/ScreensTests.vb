@@ -37,7 +37,7 @@ Public Class ScreensTests
             Rig.Click(rig.Form.WiFiToolStripMenuItem)
             rig.Pump(0.5)
             Assert.Equal({"False False False", "True True", "SERVER,,QUIT,DIR,SCRIPT,END", "SSID=farm" & vbCrLf & "QUIT|scripts\WIFI.SCR"}, seen)
-            Assert.Contains("SSID=farm" & vbCr & "#PASSWORD=pw" & vbCr & "10.0.0.9SERVER" & vbCr & "PORT=80" & vbCr & "QUIT" & vbCr & "DIR" & vbCr & "SCRIPT" & vbCr & "END" & vbCr & "SCR WIFI.SCR" & vbCr, Text(rig))
+            Assert.Contains("SSID=farm" & vbCr & "#PASSWORD=pw" & vbCr & "10.0.0.9" & vbCr & "SERVER" & vbCr & "PORT=80" & vbCr & "QUIT" & vbCr & "DIR" & vbCr & "SCRIPT" & vbCr & "END" & vbCr & "SCR WIFI.SCR" & vbCr, Text(rig))
             Assert.Equal("SSID=farm" & vbCrLf & "QUIT", File.ReadAllText(Path.Combine(rig.Folder, "scripts", "WIFI.SCR")))
             Assert.True(rig.Form.Timer2.Enabled)
         End Using
@@ -78,6 +78,10 @@ Public Class ScreensTests
             Assert.Equal({"25 04 5A 55 00 00", "0A 04 FF FF 20 01", "01 02", "AA"}, File.ReadAllLines(Path.Combine(rig.Folder, "Testdata.txt")).Take(4))
             ' A second opening sends and keeps what its own lines hold.
             Rig.OnForm("HEXTERM", Sub(f)
+                                      ' A line with a typo shows a message and sends nothing.
+                                      f.Controls("textb8").Text = "15 0G"
+                                      Rig.Answer(DialogResult.OK)
+                                      Rig.Click(f.Controls("Butt8"))
                                       f.Controls("textb7").Text = "15 01 04"
                                       rig.Received.Clear()
                                       Rig.Click(f.Controls("Butt7"))
