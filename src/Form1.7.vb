@@ -488,6 +488,7 @@ X:
                         Case 3 ' new next data
 
                             message = "Node " & NodeIndex & " " & vbCrLf
+                            If List_next_Vane.Checked = True Or Test_Mode_CheckBox.Checked = True Then RichTextBox2.AppendText(message)
 
                             For i = 0 To 3
                                 ' node vane !
