@@ -1,4 +1,4 @@
-Public Class Form4
+Partial Public Class Form4
     Dim i As Integer
     Dim edited As Byte = 0
     Dim rowIndex As Integer = 0

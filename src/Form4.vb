@@ -7,6 +7,6 @@ Imports System.Drawing.Drawing2D
 ''' <summary>
 ''' Form1 hides this form at startup and shows it from CtrlDToolStripMenuItem_Click.
 ''' </summary>
-Public Class Form4
+Partial Public Class Form4
 
 End Class

@@ -1,4 +1,4 @@
-Public Class HEXTERM
+Partial Public Class HEXTERM
     Dim Hexstr As String = "04 32 30 34 35 36"
     Dim bytes As List(Of Byte)
     ''' <summary>

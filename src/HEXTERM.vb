@@ -1,4 +1,4 @@
-Public Class HEXTERM
+Partial Public Class HEXTERM
     ' HyperTerminal clone. 
 
     Private Sub HEXTERM_Resize_Send(sender As Object, e As EventArgs) Handles Me.Resize, Me.Load
