@@ -6,9 +6,9 @@ Partial Public Class Form1
 
     Private Sub Loadprogram(ByVal path As String)
         Dim pro As Wprogramm
-        Dim cline, tstr1, tstr2, tstr3, tstr4, tstr5, tstr6, tstr7 As String
-        Dim pos, poend, pos2 As Integer
-        Dim i, Group_no, cgroup, pos3, gras As Short
+        Dim cline, tstr1, tstr2, tstr3, tstr4, tstr5, tstr6 As String
+        Dim pos, poend As Integer
+        Dim i, cgroup, pos3 As Short
         Dim ret_string As String
 
         pro = New Wprogramm
@@ -232,7 +232,7 @@ Partial Public Class Form1
         Dim pos, poend, parno, index, pos3 As Integer
         Dim nodeno As Short
         Dim snam, snax, sray, strsens As String
-        Dim vnam, vnax, vray, vstr As String
+        Dim vnam, vnax, vray As String
         Dim vano As Short
 
 

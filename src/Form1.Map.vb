@@ -1,7 +1,7 @@
 Imports System.IO.Ports
 Imports System.IO
 Imports Net_tools
-Imports GlobalVariables
+Imports TelmeTra.GlobalVariables
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -162,7 +162,7 @@ Partial Public Class Form1
     End Sub
     Private Sub create_text_boxes()
         Dim i As Integer
-        Dim yl As Integer, x As Integer, str As String, lblx As Integer, lenh As Integer
+        Dim yl As Integer, x As Integer, str As String, lenh As Integer
 
         Dim w1 As Integer = 40, box_tx As Byte = 3
         yl = 55 : x = box_tx
