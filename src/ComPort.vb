@@ -12,7 +12,7 @@ Public Class ComPort
         Dim ports() As String = IO.Ports.SerialPort.GetPortNames
         ' Plain string sort, so COM10 lists before COM2.
         Array.Sort(ports)
-        CombPort.DataSource = CType(ports, Array)
+        CombPort.DataSource = ports
         CombPort.DropDownStyle = ComboBoxStyle.DropDownList
         CombPort.DroppedDown = True
         ' With no ports found this leaves Porta as Nothing.

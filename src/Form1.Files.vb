@@ -32,7 +32,6 @@ Partial Public Class Form1
                     ' the value begins two characters after "=". pos > 1 skips lines with no "="
                     ' or with "=" at the start.
                     tstr3 = cline.Substring(0, pos - 1)
-                    poend = cline.Length
                     Select Case tstr3
                         Case "Prog"
                             tstr1 = cline.Substring(pos + 2, 2)
@@ -63,7 +62,6 @@ Partial Public Class Form1
                         Case "Group"
                             cgroup = Integer.Parse(cline.Substring(pos + 2, 3))
                             Grouppar(cgroup).Multi = Integer.Parse(cline.Substring(cline.IndexOf("M") + 2, 3))
-                            ret_string = cline.IndexOf("S") + 2
                             pos3 = cline.IndexOf("P")
                             If pos3 > 0 Then Grouppar(cgroup).Vperc = Integer.Parse(cline.Substring(pos3 + 2, 3))
                             ret_string = cline.IndexOf("S") + 2

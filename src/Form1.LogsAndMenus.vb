@@ -114,9 +114,7 @@ Partial Public Class Form1
     ''' Any text that does not parse returns defval. For example, "12a" with defval 0 gives 0.
     ''' </summary>
     Private Function to_int(ByVal str As String, ByVal defval As Integer) As Object
-        Dim value As String
-        value = str
-        If Not Integer.TryParse(value, to_int) Then ' LPARAMBOX(NB).TEXT
+        If Not Integer.TryParse(str, to_int) Then ' LPARAMBOX(NB).TEXT
             to_int = defval
         End If
         Return to_int
@@ -137,12 +135,10 @@ Partial Public Class Form1
     ''' For example, 125 with mask "00" gives "02:05".
     ''' </summary>
     Private Function min_sec(ByVal durval As Integer, ByVal Mask As String) As String
-        Dim value As String
-        Dim serr2 As Short
-        Dim veti As Short = Math.Floor(durval / 60)
-        serr2 = durval Mod 60
-        value = Format(veti, Mask) & ":" & Format(serr2, "00")
-        Return value
+        Dim seconds As Short
+        Dim minutes As Short = Math.Floor(durval / 60)
+        seconds = durval Mod 60
+        Return Format(minutes, Mask) & ":" & Format(seconds, "00")
     End Function
     ''' <summary>
     ''' Needs at least one ":"; any seconds part is ignored. For example, "1:30" gives 5400.
@@ -571,7 +567,6 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
     End Sub
     Private Sub Buttontst() ' TEST ETC
 
-        Debug.WriteLine(Date.Now.ToString("yyyy/MM/dd HH:mm:ss")) ' ΩΡΑ
         Debug.WriteLine(Date.Now.ToString("yyyy/MM/dd HH:mm:ss")) ' ΩΡΑ
         Dim t As DateTime
         t = TimeOfDay

@@ -435,7 +435,6 @@ Partial Public Class Form1
     ''' </summary>
     Public Function str2buffer(Hexstr As String) As Short
         Hexstr = Replace(Hexstr, " ", "")
-        Hexstr = Replace(Hexstr, " ", "")
         If Len(Hexstr) Mod 2 = 1 Then
             Hexstr = "0" & Hexstr
         End If
@@ -582,7 +581,6 @@ Partial Public Class Form1
         PictureBox1.Focus()
         If e.Button = MouseButtons.Left Then
             xpos1 = e.X
-            xpos1 = e.X
 
             Debug.WriteLine(e.Button)
             If usednn > 0 And Loc_adj_CheckBox.Checked Then
@@ -598,7 +596,6 @@ Partial Public Class Form1
                     CurrentPoint.X = e.X - 12
                     CurrentPoint.Y = e.Y - 12
                     Vane(usednn).BackColor = Color.Lime
-                    Vane(usednn).Location = CurrentPoint
                     Vane(usednn).Location = CurrentPoint
                 End If
                 ' Clearing usednn makes each selection move only once.

@@ -159,7 +159,7 @@ Partial Public Class Form4
         Next
 
         For i = 1 To r
-            myrow = New String() {i.ToString, Grouppar(i).Multi.ToString, CInt(Grouppar(i).Vperc), Grouppar(i).Vstring}
+            myrow = New String() {i.ToString, Grouppar(i).Multi.ToString, Grouppar(i).Vperc.ToString, Grouppar(i).Vstring}
             DGVgroups.Rows.Add(myrow)
         Next
 
@@ -167,8 +167,6 @@ Partial Public Class Form4
 
     Public Sub Update_Groups()
 
-        Dim newgroup As New Wprogramm
-        newgroup = Nothing
         Dim groupnr As Integer = 1
         ' Writes grid row k back to Grouppar(k + 1) and empties the groups after the last row, so
         ' Saveprogram skips them. Deleting a row therefore moves every later group down one number
@@ -231,8 +229,6 @@ Partial Public Class Form4
 
     '   Update description for the Vanes
     Private Sub Update_Vanes()
-        Dim newprogr As New Wprogramm
-        newprogr = Nothing
         Dim j As Integer = 1
         For Each rw As DataGridViewRow In DGV_UVanes.Rows
             If rw.IsNewRow Then

@@ -105,7 +105,7 @@ Partial Public Class HEXTERM
         Dim bytes1 As New List(Of Byte)
 
         Dim Hex As String = "04 32 30 34 35 36" 'Original string want to tranfer
-        Hex = Replace(Hex, " ", "") : Hex = Replace(Hex, " ", "") 'remove all the space(maybe remove the back spece of string
+        Hex = Replace(Hex, " ", "") 'remove all the space(maybe remove the back spece of string
         If Len(Hex) Mod 2 = 1 Then Hex = "0" + Hex     'If the length of string is odd, let it become even that string can use every 2 chars to tranfer 
         Debug.WriteLine(Hex)
         For i As Integer = 0 To Hex.Length - 1 Step 2
@@ -215,7 +215,7 @@ Partial Public Class HEXTERM
     End Sub
 
     Private Sub str2buffer()    'translate string to buffer arrary
-        Hexstr = Replace(Hexstr, " ", "") : Hexstr = Replace(Hexstr, " ", "")
+        Hexstr = Replace(Hexstr, " ", "")
         ' For example, "04 32 30" becomes "043230", which fills buffer with 04 32 30 and sets
         ' length to 3. Characters other than hex digits throw a FormatException.
         If Len(Hexstr) Mod 2 = 1 Then Hexstr = "0" + Hexstr
@@ -229,7 +229,7 @@ Partial Public Class HEXTERM
 
     Private Sub str2bytes() 'translate string to bytes list
         Dim bytes1 As New List(Of Byte)
-        Hexstr = Replace(Hexstr, " ", "") : Hexstr = Replace(Hexstr, " ", "")
+        Hexstr = Replace(Hexstr, " ", "")
         If Len(Hexstr) Mod 2 = 1 Then Hexstr = "0" + Hexstr
         For i As Integer = 0 To Hexstr.Length - 1 Step 2
             'We use a step of two because we are processing two digits at a time.

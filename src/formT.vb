@@ -48,7 +48,6 @@ Public Class formT
     End Sub
 
     Private Sub Update_Vanes()
-        Dim Z As Wprogramm = Nothing
         Dim rowno As Integer = 1
         For Each Drow As DataGridViewRow In DGV_Vanes.Rows
             If Drow.IsNewRow Then Exit Sub
