@@ -157,7 +157,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' This is the only Public field, so code outside the form may read or replace this array.
     ''' </summary>
-    Public studentList() As Student
+    Public nodeRecordList() As NodeRecord
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

@@ -10,7 +10,7 @@ Partial Public Class Form1
 
     Private Sub List_Vanelog(ByVal V As Byte)
         Dim anagnosi As String
-        Dim LValue, loop_cnt As Short
+        Dim LValue, bar_pos As Short
         Dim sfound As Byte = 0
         ' The path is built only while the field is empty, so it keeps the month of the first call
         ' for the life of the form.
@@ -23,14 +23,14 @@ Partial Public Class Form1
             Using sr As StreamReader = New StreamReader(LogFile)
                 anagnosi = sr.ReadLine()
                 While (Not (anagnosi Is Nothing))
-                    loop_cnt = anagnosi.IndexOf("|")
+                    bar_pos = anagnosi.IndexOf("|")
                     ' A line is used only if it has a "|" after its first character. Lines with no
                     ' "|", or with "|" in first place, are never shown.
-                    If loop_cnt > 0 Then
+                    If bar_pos > 0 Then
                         ' The three characters after the first "|" are read as the vane number.
                         ' Text that does not parse counts as vane 0.
-                        Dim junk3 As String = anagnosi.Substring(loop_cnt + 1, 3) ' V
-                        If Not Integer.TryParse(junk3, LValue) Then
+                        Dim vane_text As String = anagnosi.Substring(bar_pos + 1, 3) ' V
+                        If Not Integer.TryParse(vane_text, LValue) Then
                             LValue = 0
                         End If
                         ' V = 0 forces a match on every line, so the whole month's log is listed.
@@ -56,16 +56,16 @@ Partial Public Class Form1
     Private Sub Do_Nodelog(ByVal N As Byte)
         Dim Logdata As String
         Dim ts As TimeSpan
-        Dim vseria As String = " | "
+        Dim separator As String = " | "
         ' Node_RTC holds seconds. For example, 90061 becomes "1.01:01:01"
         ' (days.hours:minutes:seconds).
         ts = TimeSpan.FromSeconds(Node_RTC(N))
-        Logdata = N & vseria & Format(Node_battery(N), "0,00") & vseria & ts.ToString _
-            & vseria & "V" & Format(Node_Vers(N), "0000") ' ΚΕΝΡΟ ΛΟΓΩΝ
+        Logdata = N & separator & Format(Node_battery(N), "0,00") & separator & ts.ToString _
+            & separator & "V" & Format(Node_Vers(N), "0000") ' ΚΕΝΡΟ ΛΟΓΩΝ
         ' Six neighbour/value pairs match the N1=A1 to N6=A6 header. Node_nb and Node_rs need at
         ' least six columns.
         For NeighbourIndex = 0 To 5
-            Logdata = Logdata & vseria & Node_nb(N, NeighbourIndex).ToString.PadLeft(2) & "=" & Node_rs(N, NeighbourIndex).ToString.PadLeft(2)
+            Logdata = Logdata & separator & Node_nb(N, NeighbourIndex).ToString.PadLeft(2) & "=" & Node_rs(N, NeighbourIndex).ToString.PadLeft(2)
         Next
         Do_Node_text_log(Logdata)
     End Sub
@@ -306,7 +306,7 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
         ' ΑΠΟΘΗΚΕΥΣΗ VANE DEFINITION ΣΤΟΝ ΚΥΡΙΩΣ ΚΟΜΒΟ ΣΑΝ ΝΟΔΟΥΣ ΜΕ ΔΙΕΥΘΥΝΣΗ ΑΠΟ 21 ΚΑΙ ΕΠΑΝΩ
         ' ΕΝΤΟΛΗ:  20.28.Πεδίο αποθήκευσης.VΝΟΔΟΣ.ΔΙΕΥΘΥΝΣΗ DEC=ΠΕΡΙΓΡΑΦΗ.ΔΙΕΥΘΥΝΣΗ DEC&ΔΙΕΥΘΥΝΣΗ HEX
         ' ΠΕΔΙΟ αποθήκευσης διευθύνσεων για (ΕΓΓΡΑΦΗ) από 1 μέχρι ... ΚΑΘΕ 40 χαρακτήρες
-        Dim Pa As Short = 1
+        Dim slot As Short = 1
         Dim i As Short
         Dim data As String
 
@@ -321,9 +321,9 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
                 Next
                 TXbuff(0) = 20
                 TXbuff(1) = 28 ' ΠΕΡΙΓΡΑΦΗ ΑΝΤΙΣΤΟΙΧΙΣΗΣ ΒΑΝΑΣ
-                ' Pa numbers the storage slot from 1 and goes up only for vanes that exist, so
+                ' slot numbers the storage slots from 1 and goes up only for vanes that exist, so
                 ' slots stay consecutive even where Vane has gaps.
-                TXbuff(2) = Pa
+                TXbuff(2) = slot
                 ' The node number goes as two decimal digits. For example, Vnode 27 sends 2 and
                 ' then 7.
                 TXbuff(3) = GlobalVariables.vanepar(vn).Vnode \ 10
@@ -352,7 +352,7 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
                 RichTextBox2.AppendText(GlobalVariables.vanepar(vn).Vdescr & data & "  " & vbCrLf) ' ΒΑΝΑ ΚΑΙ ΑΡΙΘΜΟΣ ΒΑΝΑΣ
                 RichTextBox2.ScrollToCaret()
                 wait(200)
-                Pa = Pa + 1
+                slot = slot + 1
             End If
         Next vn
         Timer2.Start()
@@ -364,11 +364,11 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
         ' ΕΝΤΟΛΗ:  19.29.Πεδίο αποθήκευσης DEC.TEXTDATA 
         '-----------------------------------------------------------------
         ' H ΕΝΤΟΛΗ SEND WIFI ΕΓΚΑΤΑΣΤΕΙ ΤΟ WIFI (21.3.!!)
-        Dim Pa As Byte = 1
+        Dim slot As Byte = 1
         Dim Portnb As Short
         Dim i As Short ' ΜΕΤΡΗΤΑΣ
         Dim n As Short
-        Dim filler As String
+        Dim boxtext As String
         Dim dechr As Char
         clear_TXbuff(0)
         Timer2.Stop()
@@ -388,25 +388,25 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
                 Next
                 ' The slot number is the parameter index plus 44. For example, parameter 21 goes
                 ' to slot 65.
-                Pa = NB + 44
-                dechr = Convert.ToChar(Pa)
-                filler = parambox(NB).Text
+                slot = NB + 44
+                dechr = Convert.ToChar(slot)
+                boxtext = parambox(NB).Text
 
                 ' Frame: 19, 29, slot, then the ASCII text of the box starting at byte 3.
                 TXbuff(0) = 19
                 TXbuff(1) = 29 ' ΠΕΡΙΓΡΑΦΗ ΑΝΤΙΣΤΟΙΧΙΣΗΣ pa
-                TXbuff(2) = Pa
-                Dim hexbytes() = Encoding.ASCII.GetBytes(filler)
+                TXbuff(2) = slot
+                Dim textbytes() = Encoding.ASCII.GetBytes(boxtext)
                 i = 0
-                For Each bytle As Byte In hexbytes
+                For Each bytle As Byte In textbytes
                     TXbuff(3 + i) = bytle
                     i = i + 1
                 Next
                 sent_TXbuff()
-                RichTextBox2.AppendText(filler & vbCrLf)
+                RichTextBox2.AppendText(boxtext & vbCrLf)
                 RichTextBox2.ScrollToCaret()
                 wait(200)
-                Pa = Pa + 1
+                slot = slot + 1
             End If
         Next
         ' PORT
@@ -584,7 +584,7 @@ ByVal e As System.EventArgs) Handles Parameter_send_Button.Click
 
     Private Sub testling()
         ' MAKE COMMON ARRAY FROM NODE AND VANE INFORMATION
-        Dim query2 = From s In studentList
+        Dim query2 = From s In nodeRecordList
                     Order By s.dotime, s.neighbours
                     Select s
     End Sub

@@ -201,9 +201,9 @@ Partial Public Class Form1
     ''' not sorted by time.
     ''' </summary>
     Public Sub Make_exelist()
-        Dim Vn As Int16, vane_id As Int16, n As Int16
+        Dim group_id As Int16, vane_id As Int16, n As Int16
         Dim i As Integer, j As Integer, prg As Integer, min_time As Integer, dur As Integer
-        Dim used_for_Nb As Integer, per As Integer, pause As Integer
+        Dim global_percent As Integer, per As Integer, pause As Integer
         Dim strtime As String, multi As String
         Dim nexttime As Long
         Dim every As Byte, Day As Byte
@@ -211,7 +211,7 @@ Partial Public Class Form1
 
         Dim label_pause As Int16 = to_int(labeltxt(3), 0)
         Dim port_delay As Int16 = to_int(labeltxt(4), 0)
-        used_for_Nb = to_int(G_percent, 100)
+        global_percent = to_int(G_percent, 100)
         pause = to_int(parambox(5).Text, 0) ' Seconds between pumps
         'Init Exe List 
         For i = 0 To 200 : Exelist_dur(i) = 0 : Next
@@ -219,14 +219,14 @@ Partial Public Class Form1
         ' Exelist_Size and relies on its duration being 0.
         n = 0
         For prg = 0 To Wprograms.Count - 1
-            Vn = Wprograms(prg).Ugroup
-            If Vn > 0 Then
+            group_id = Wprograms(prg).Ugroup
+            If group_id > 0 Then
                 per = Wprograms(prg).Dperc
                 strtime = Wprograms(prg).time.ToString("HH:mm") : nexttime = GetSecs_hm(strtime)
                 every = Wprograms(prg).Every
                 Day = Wprograms(prg).Day
-                Vstring_To_array(Grouppar(Vn).Vstring)
-                multi = Grouppar(Vn).Multi
+                Vstring_To_array(Grouppar(group_id).Vstring)
+                multi = Grouppar(group_id).Multi
                 ' Multi is the number of valves of a group run at once, held to 1 to 4.
                 If multi = 0 Then multi = 1
                 If multi > 4 Then multi = 4
@@ -240,7 +240,7 @@ Partial Public Class Form1
                     dur = value(j + 1)
                     ' Scales by the global percentage and the program's percentage, e.g. 600 s at
                     ' 100 and 50 gives 600*100*50/10000 = 300 s.
-                    dur = dur * used_for_Nb * per / 10000 'Total dur for interval * pecentage
+                    dur = dur * global_percent * per / 10000 'Total dur for interval * pecentage
                     ' Steps of 20 s or less are left out of the list.
                     If dur > 20 Then
                         min_time = 0
@@ -256,7 +256,7 @@ Partial Public Class Form1
                         Exelist_time(n) = nexttime
                         Exelist_vane(n) = vane_id
                         Exelist_dur(n) = dur
-                        Exelist_Group(n) = Vn
+                        Exelist_Group(n) = group_id
                         Exelist_Mult(n) = multi
                         Exelist_Every(n) = every
                         Exelist_Day(n) = Day

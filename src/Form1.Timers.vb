@@ -212,21 +212,21 @@ X:
                 NeighbourIndex = 0
                 Test_text("N01")
 
-                Dim X1, X2 As Byte
+                Dim neighbour, rssi As Byte
 
                 For i = 2 To dpnt - 1 Step 3
 
-                    X1 = RXbuff(i + 1)
-                    X2 = RXbuff(i + 2)
+                    neighbour = RXbuff(i + 1)
+                    rssi = RXbuff(i + 2)
 
-                    If X1 < Maxnodes And X1 > 0 Then
+                    If neighbour < Maxnodes And neighbour > 0 Then
 
 
-                        Test_text("  " + X1.ToString)
-                        Test_text("=" + X2.ToString)
+                        Test_text("  " + neighbour.ToString)
+                        Test_text("=" + rssi.ToString)
 
-                        Node_nb(1, NeighbourIndex) = X1
-                        Node_rs(1, NeighbourIndex) = X2
+                        Node_nb(1, NeighbourIndex) = neighbour
+                        Node_rs(1, NeighbourIndex) = rssi
                         NeighbourIndex += 1
 
                     End If
@@ -728,7 +728,7 @@ X:
 
         Dim sLogfilename As String = Logs_dir & "\VaneLog_" & DateTime.Today.ToString("yyyy-MM") & ".TXT"
 
-        Dim consoleWriter As IO.StreamWriter
+        Dim logWriter As IO.StreamWriter
 
 
         Dim DataString, StatusString, litstring, duration As String
@@ -737,10 +737,10 @@ X:
         Try
 
             If Not IO.File.Exists(sLogfilename) Then
-                consoleWriter = IO.File.CreateText(sLogfilename)
+                logWriter = IO.File.CreateText(sLogfilename)
             Else
 
-                consoleWriter = IO.File.AppendText(sLogfilename)
+                logWriter = IO.File.AppendText(sLogfilename)
 
             End If
 
@@ -814,14 +814,14 @@ X:
                                duration.PadLeft(5) + " | " +
                                  litstring
 
-                consoleWriter.WriteLine(DataString)
+                logWriter.WriteLine(DataString)
 
                 RichTextBox2.AppendText(DataString + vbCrLf)
                 RichTextBox2.ScrollToCaret()
 
             End If
 
-            consoleWriter.Close()
+            logWriter.Close()
 
 
         Catch ex As System.IO.IOException
@@ -836,22 +836,22 @@ X:
 
         Dim sLogfilename As String = Logs_dir & "\VaneLog_" & DateTime.Today.ToString("yyyy-MM") & ".TXT"
 
-        Dim consoleWriter As IO.StreamWriter
+        Dim logWriter As IO.StreamWriter
 
         ' Code that may produce an IOException.
         Try
 
 
             If Not IO.File.Exists(sLogfilename) Then
-                consoleWriter = IO.File.CreateText(sLogfilename)
+                logWriter = IO.File.CreateText(sLogfilename)
             Else
 
-                consoleWriter = IO.File.AppendText(sLogfilename)
+                logWriter = IO.File.AppendText(sLogfilename)
 
             End If
 
-            consoleWriter.WriteLine(VaneLogText)
-            consoleWriter.Close()
+            logWriter.WriteLine(VaneLogText)
+            logWriter.Close()
 
 
         Catch ex As System.IO.IOException
@@ -865,21 +865,21 @@ X:
 
         Dim sLogfilename As String = Logs_dir & "\HumLog_" & DateTime.Today.ToString("yyyy-MM") & ".TXT"
 
-        Dim consoleWriter As IO.StreamWriter
+        Dim logWriter As IO.StreamWriter
 
         ' Code that may produce an IOException.
         Try
 
             If Not IO.File.Exists(sLogfilename) Then
-                consoleWriter = IO.File.CreateText(sLogfilename)
+                logWriter = IO.File.CreateText(sLogfilename)
             Else
 
-                consoleWriter = IO.File.AppendText(sLogfilename)
+                logWriter = IO.File.AppendText(sLogfilename)
 
             End If
 
-            consoleWriter.WriteLine(message)
-            consoleWriter.Close()
+            logWriter.WriteLine(message)
+            logWriter.Close()
 
         Catch ex As System.IO.IOException
 

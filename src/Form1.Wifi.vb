@@ -5,7 +5,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 #Region "Wifi"
 
-    Public Structure Student
+    Public Structure NodeRecord
         Dim Location As Point
         Dim neighbours As String
         Dim dotime As Date

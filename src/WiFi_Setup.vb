@@ -39,7 +39,7 @@ Public Class WiFi_Setup
     End Sub
 
 
-    Private Sub Form4_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub WiFi_Setup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         gridSetup()
     End Sub
 
@@ -80,11 +80,11 @@ Public Class WiFi_Setup
 
         Thread.Sleep(500)
 
-        Dim foo As Char
+        Dim ch As Char
         Dim count As Integer = 0
         ' The IP text goes out one character at a time, then a carriage return ends it.
-        For Each foo In WiFi_IP.Text
-            ComPort.SerialPort1.Write(foo)
+        For Each ch In WiFi_IP.Text
+            ComPort.SerialPort1.Write(ch)
             Thread.Sleep(80)
 
             count = count + 1

@@ -81,13 +81,13 @@ Public Class formT
     ''' <summary>
     ''' Update_Vanes is skipped here, so grid edits are discarded.
     ''' </summary>
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Exit_Button.Click
+    Private Sub Exit_Button_Click(sender As Object, e As EventArgs) Handles Exit_Button.Click
         SaveRFS = False
         Form_ret_value = 0
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Save_Exit_Button.Click
+    Private Sub Save_Exit_Button_Click(sender As Object, e As EventArgs) Handles Save_Exit_Button.Click
         Update_Vanes()
         SaveRFS = True
         Form_ret_value = 0
