@@ -321,16 +321,16 @@ Partial Public Class Form1
     ''' Parses "valve/duration" pairs separated by any of / = _ or space into value; valuesize ends
     ''' as the last index filled. An empty string sets valuesize to -1, so no pair is read.
     ''' </summary>
-    Private Sub Vstring_To_array(path As String)
+    Private Sub Vstring_To_array(pairs As String)
         Dim i As Int16 : Dim SplitTheseStrings As String()
-        Dim deilimiters As Char() = {"/"c, "="c, "_"c, " "c}
+        Dim delimiters As Char() = {"/"c, "="c, "_"c, " "c}
         ' Repeated spaces are collapsed so a double space does not yield an empty field for Parse.
-        While (InStr(1, path, "  ", vbBinaryCompare) <> 0)
-            path = Replace(path, "  ", " ", , , vbBinaryCompare)
+        While (InStr(1, pairs, "  ", vbBinaryCompare) <> 0)
+            pairs = Replace(pairs, "  ", " ", , , vbBinaryCompare)
         End While
-        path = Trim(path)
-        If path <> "" Then
-            SplitTheseStrings = path.Split(deilimiters)
+        pairs = Trim(pairs)
+        If pairs <> "" Then
+            SplitTheseStrings = pairs.Split(delimiters)
             i = 0 : For Each spt As String In SplitTheseStrings
                 If i Mod 2 = 0 Then 'time
                     value(i) = Int32.Parse(spt)
@@ -401,7 +401,7 @@ Partial Public Class Form1
         Programm_RichTextBox.AppendText("                  ΑΝΑΛΥΤΙΚΟ ΠΡΟΓΡΑΜΜΑ " + vbNewLine)
         Programm_RichTextBox.AppendText(" ΟΜ. ΜΑΖΙ ΒΑΝΑ ΚΑΘΕ ΠΟΤΕ    ΑΡΧΗ      ΔΙΑΡΚΕΙΑ    ΤΕΛΟΣ " + vbNewLine)
         Programm_RichTextBox.AppendText("---------------------------------------------------------" + vbNewLine)
-        Dim Group, vane_id, Vaneb, Node, Multi, j As Int16
+        Dim Group, vane_id, Vaneb, valve_digit, Multi, j As Int16
         Dim dur As Integer
         Dim Time As Long, lasttime As Long = 0 : Dim StartTS, DurationTS As TimeSpan
         Dim every, Day As Byte
@@ -411,9 +411,9 @@ Partial Public Class Form1
             Group = Exelist_Group(j) : Multi = Exelist_Mult(j)
             every = Exelist_Every(j) : Day = Exelist_Day(j)
             DurationTS = TimeSpan.FromSeconds(dur) : StartTS = TimeSpan.FromSeconds(Time)
-            Vaneb = vanepar(vane_id).Vnode : Node = Vaneb Mod 10 : x = " " : z = " " : y = " "
+            Vaneb = vanepar(vane_id).Vnode : valve_digit = Vaneb Mod 10 : x = " " : z = " " : y = " "
             ' The row goes red when the valve digit of Vnode is 0, marked by z.
-            If Node = 0 Then z = "#" : Programm_RichTextBox.SelectionColor = Color.Red
+            If valve_digit = 0 Then z = "#" : Programm_RichTextBox.SelectionColor = Color.Red
             ' Durations over 540 minutes or under 20 s are marked.
             If dur > (540 * 60) Or dur < 20 Then x = "#" : Programm_RichTextBox.SelectionColor = Color.Red
             ' A start earlier than the latest start seen so far is marked; lasttime only moves

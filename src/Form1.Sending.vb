@@ -169,44 +169,44 @@ Partial Public Class Form1
     ''' &amp;HE8.
     ''' </summary>
     Private Sub Vane_par_to_txbuf(vaneNo As Byte, pos As Byte)
-        Dim chd1 As Short
+        Dim field_val As Short
         ' Sent in half units. "/" is floating division and the Short assignment rounds half to
         ' even, so a delay of 5 becomes 2 and 7 becomes 4.
-        chd1 = vanepar(vaneNo).Ch_Delay / 2
-        TXbuff(pos + 4) = (chd1 And &HFF)
-        chd1 = vanepar(vaneNo).Minflow
-        TXbuff(pos + 1) = (chd1 And &HFF)
-        Dim chd2 As Short = (chd1 And &H300) / &H100
-        chd1 = vanepar(vaneNo).Maxflow
+        field_val = vanepar(vaneNo).Ch_Delay / 2
+        TXbuff(pos + 4) = (field_val And &HFF)
+        field_val = vanepar(vaneNo).Minflow
+        TXbuff(pos + 1) = (field_val And &HFF)
+        Dim high_bits As Short = (field_val And &H300) / &H100
+        field_val = vanepar(vaneNo).Maxflow
         ' A Maxflow of 0 is sent as 500, so a zero never goes out in this field.
-        If chd1 = 0 Then
-            chd1 = 500
+        If field_val = 0 Then
+            field_val = 500
         End If
-        TXbuff(pos + 2) = (chd1 And &HFF)
-        chd2 = chd2 + (chd1 And &H300) / &H40
-        chd1 = vanepar(vaneNo).PpLit
-        TXbuff(pos + 3) = (chd1 And &HFF)
-        chd2 = chd2 + (chd1 And &HF00) / &H10
-        TXbuff(pos + 0) = chd2
+        TXbuff(pos + 2) = (field_val And &HFF)
+        high_bits = high_bits + (field_val And &H300) / &H40
+        field_val = vanepar(vaneNo).PpLit
+        TXbuff(pos + 3) = (field_val And &HFF)
+        high_bits = high_bits + (field_val And &HF00) / &H10
+        TXbuff(pos + 0) = high_bits
     End Sub
     ''' <summary>
     ''' Writes three bytes per vane at pos: the humidity low byte, the sensor number and the program
     ''' shift. Bytes pos+3 and pos+4 keep the zero from the buffer clear.
     ''' </summary>
     Private Sub Vane_Hpar_to_txbuf(vaneNo As Byte, pos As Byte)
-        Dim chd1 As Short
-        Dim chs1 As Byte
-        chd1 = vanepar(vaneNo).Humidity
-        TXbuff(pos + 0) = (chd1 And &HFF)
-        chd1 = vanepar(vaneNo).Sensor
-        chs1 = vanepar(vaneNo).Vnode / 10       'get vane,Node no 
+        Dim field_val As Short
+        Dim vane_node As Byte
+        field_val = vanepar(vaneNo).Humidity
+        TXbuff(pos + 0) = (field_val And &HFF)
+        field_val = vanepar(vaneNo).Sensor
+        vane_node = vanepar(vaneNo).Vnode / 10       'get vane,Node no 
         ' A sensor equal to Vnode / 10 is sent as 255.
-        If chs1 = chd1 Then
-            chd1 = 255            ' arxikopoihsh sto unused
+        If vane_node = field_val Then
+            field_val = 255            ' arxikopoihsh sto unused
         End If
-        TXbuff(pos + 1) = (chd1 And &HFF)
-        chd1 = vanepar(vaneNo).Prog_Shift
-        TXbuff(pos + 2) = (chd1 And &HFF)
+        TXbuff(pos + 1) = (field_val And &HFF)
+        field_val = vanepar(vaneNo).Prog_Shift
+        TXbuff(pos + 2) = (field_val And &HFF)
     End Sub
     Private Sub Send_exit_Button_Click(sender As Object, e As EventArgs) Handles Send_exit_Button.Click
         Send_exit()
