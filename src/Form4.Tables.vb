@@ -80,7 +80,6 @@ Partial Public Class Form4
     Private Sub UpdateProg()
 
         Dim newprog As New Wprogramm
-        newprog = Nothing
 
         ' The loop stops at the new-row placeholder, which is always the last row.
         Wprograms.Clear()
@@ -135,7 +134,7 @@ Partial Public Class Form4
             CMS_Delete_Prog_row.Show(Cursor.Position)
         End If
     End Sub
-    Private Sub CMS_Delete_Prog_row_Opening(sender As Object, e As EventArgs) Handles CMS_Delete_Prog_row.Click
+    Private Sub CMS_Delete_Prog_row_Click(sender As Object, e As EventArgs) Handles CMS_Delete_Prog_row.Click
         ' RemoveAt throws on the uncommitted new row, so the placeholder is skipped.
         If Not PROGRAM.Rows(rowIndex).IsNewRow Then PROGRAM.Rows.RemoveAt(rowIndex)
 

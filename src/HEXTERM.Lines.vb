@@ -123,9 +123,7 @@ Partial Public Class HEXTERM
     End Sub
 
     Private Sub Textbut_Click(sender As Object, e As EventArgs)
-        Dim Tempbutton As Button    'ceate an button
-        Tempbutton = sender     'let the button tranfer to the moused button
-        Buttonused = Tempbutton
+        Buttonused = sender
         Debug.WriteLine(Buttonused.Text)
         sent_text()
     End Sub
@@ -198,12 +196,12 @@ Partial Public Class HEXTERM
     End Sub
 
     Private Sub sent_text()
-        Dim SerialPortSendbyte As Int16 = Integer.Parse(Buttonused.Text)
-        Debug.WriteLine(textbox(SerialPortSendbyte).Text)
+        Dim line_no As Int16 = Integer.Parse(Buttonused.Text)
+        Debug.WriteLine(textbox(line_no).Text)
         RichTextBox1.SelectionColor = Drawing.Color.Blue
-        RichTextBox1.AppendText(textbox(SerialPortSendbyte).Text) : RichTextBox1.AppendText(vbCrLf)
+        RichTextBox1.AppendText(textbox(line_no).Text) : RichTextBox1.AppendText(vbCrLf)
         RichTextBox1.ScrollToCaret()
-        Hexstr = textbox(SerialPortSendbyte).Text
+        Hexstr = textbox(line_no).Text
         Try
             str2buffer()
             ' Only the first length bytes of buffer are sent. A line that is not hex, that holds
@@ -228,7 +226,6 @@ Partial Public Class HEXTERM
     End Sub
 
     Private Sub str2bytes() 'translate string to bytes list
-        Dim bytes1 As New List(Of Byte)
         Hexstr = Replace(Hexstr, " ", "")
         If Len(Hexstr) Mod 2 = 1 Then Hexstr = "0" + Hexstr
         For i As Integer = 0 To Hexstr.Length - 1 Step 2
